@@ -352,7 +352,7 @@ Partial Public Class Form1
             ' Counts are keyed by the track name without folder or extension. Files with the same
             ' name in different folders therefore share one count.
             ptimes = PlayTimes.Read("Play Times", Song, "")
-            ptimes = ptimes + 1
+            ptimes = Val(ptimes) + 1
             PlayTimes.Save("play times", Song, ptimes)
             Dim sends As String = Style.Read("chatsends", "play", "")
             ' The 1-based playlist position, so index 1233 shows as "1,234".

@@ -74,7 +74,7 @@ Partial Public Class Form1
             ' Play counts are keyed by the censored song name, so the count follows what is shown
             ' in chat.
             ptimes = PlayTimes.Read("Play Times", "" + Song + "", "")
-            ptimes = (ptimes) + 1
+            ptimes = Val(ptimes) + 1
             PlayTimes.Save("play times", "" + Song + "", ptimes)
             ' The all-tracks total is read, bumped and saved on every successful start, including
             ' when this runs as a retry.
@@ -215,7 +215,7 @@ Partial Public Class Form1
             id3comments.Text = ID3.Comment
             postmr.Enabled = True
             ptimes = PlayTimes.Read("Play Times", "" + Song + "", "")
-            ptimes = ptimes + 1
+            ptimes = Val(ptimes) + 1
             PlayTimes.Save("play times", "" + Song + "", ptimes)
             TPlayed = Timez.Read("Total", "Total", "")
             TPlayed += 1

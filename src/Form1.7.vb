@@ -4,7 +4,6 @@ Imports Microsoft.VisualBasic
 Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
-    Dim Custom As INI
 
 #Region " Back "
     ''' <summary>
@@ -70,9 +69,8 @@ Partial Public Class Form1
             postmr.Enabled = True
             ' Counts are keyed by the censored song name.
             ptimes = PlayTimes.Read("Play Times", String.Concat("", Song, ""), "")
-            ' The stored count is a string, and adding 1 converts it to a number. An entry that
-            ' isn't numeric throws and lands in the Catch.
-            ptimes = ptimes + 1
+            ' The stored count is a string; Val reads a missing entry (a first play) as 0.
+            ptimes = Val(ptimes) + 1
             PlayTimes.Save("play times", String.Concat("", Song, ""), ptimes)
             TPlayed = Timez.Read("Total", "Total", "")
             TPlayed = TPlayed + 1
@@ -224,7 +222,7 @@ Partial Public Class Form1
             postmr.Enabled = True
             ' Repeats share the per-song and total counters with every other play.
             ptimes = PlayTimes.Read("Play Times", String.Concat("", Song, ""), "")
-            ptimes = ptimes + 1
+            ptimes = Val(ptimes) + 1
             PlayTimes.Save("play times", String.Concat("", Song, ""), ptimes)
             TPlayed = Timez.Read("Total", "Total", "")
             TPlayed = TPlayed + 1

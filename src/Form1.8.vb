@@ -47,7 +47,7 @@ Partial Public Class Form1
             ptimes = PlayTimes.Read("Play Times", "" & Song & "", "")
             ' Adds one to the count stored under the song name. Files with the same name in
             ' different folders share one count.
-            ptimes = CStr(CDbl(ptimes) + 1)
+            ptimes = CStr(Val(ptimes) + 1)
             PlayTimes.Save("play times", "" & Song & "", ptimes)
 
 
