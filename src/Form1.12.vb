@@ -266,6 +266,10 @@ err1:
 #End Region
 
 #Region "Misc"
+    Private Sub CS1_ChatScan(ByVal sender As Object, ByVal e As Axfscan.__K_Scan_ChatScanEvent) Handles CS1.ChatScan
+        HandleChat(e.screenName, e.what_Said)
+    End Sub
+
     Sub HandleChat(ByVal screenName As String, ByVal text As String)
         ' Messages from screen names that are not the user's own are ignored. The command match
         ' ignores case.
