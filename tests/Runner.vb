@@ -28,8 +28,10 @@ Public Module Runner
                 If m.GetCustomAttributes(GetType(FactAttribute), False).Length > 0 AndAlso (args.Length = 0 OrElse Array.Exists(args, Function(a) m.Name.Contains(a))) Then tests.Add(m)
             Next
         Next
-        ' Files first in name order (StartTests first), then the methods as written.
-        tests.Sort(Function(a, b) If(a.DeclaringType Is b.DeclaringType, a.MetadataToken.CompareTo(b.MetadataToken), String.CompareOrdinal(a.DeclaringType.Name, b.DeclaringType.Name)))
+        ' StartTests first (it starts the program), then the classes in name order, each one's
+        ' methods as written.
+        Dim key As Func(Of MethodInfo, String) = Function(m) If(m.DeclaringType.Name = "StartTests", "", m.DeclaringType.Name)
+        tests.Sort(Function(a, b) If(a.DeclaringType Is b.DeclaringType, a.MetadataToken.CompareTo(b.MetadataToken), String.CompareOrdinal(key(a), key(b))))
         For Each m As MethodInfo In tests
             Dim name As String = m.DeclaringType.Name & "." & m.Name
             Try

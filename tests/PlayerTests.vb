@@ -1,0 +1,68 @@
+Imports System.IO
+
+''' <summary>Playing through the chat: tags, play counts, the play line, styles, the room and drives.</summary>
+Public Class PlayerTests
+    Private ReadOnly F As Form1 = Form1.GlobalForm
+
+    <Fact()> _
+    Public Sub PlayingATaggedTrackFillsTheTagsCountsItAndSaysTheLine()
+        Dim line As String = Chat.Ask("p first", "Playing: ")
+        Assert.Contains("Artist One - First Song", line)
+        Assert.Contains("<b>128,000Bps</b>", line)
+        Assert.Contains("<b>0.05 MB</b>", line)
+        Assert.Contains("<font color=#000080>", line)
+        Assert.DoesNotContain("{", line)
+        Assert.Contains("Played: <font color=#800000><b>1</b>", line)
+        Assert.Equal({"Artist One", "First Song", "Best Of", "3", "17", "2007", "a comment"}, {F.id3artist.Text, F.id3title.Text, F.id3album.Text, F.id3track.Text, F.id3genre.Text, F.id3year.Text, F.id3comments.Text})
+        Assert.Contains("Played: <font color=#800000><b>2</b>", Chat.Ask("p first", "Playing: "))
+        Assert.Equal("2", New INI(Path.Combine(Runner.Folder, "PlayTimes.ini")).Read("Play Times", "Artist One - First Song"))
+        F.Stp()
+    End Sub
+
+    <Fact()> _
+    Public Sub AnUnplayableFileIsSaidAndAnotherPlays()
+        F.PL.Items.Add("Broken")
+        F.Dirs.Items.Add(Path.Combine(Runner.Music, "Broken.mp3"))
+        Try
+            File.WriteAllText(Path.Combine(Runner.Music, "Broken.mp3"), "not audio")
+            Assert.Contains("<b>Broken</b>", Chat.Ask("p broken", "Unplayable Media:"))
+            Chat.WaitFor("Random: ")
+        Finally
+            F.Stp()
+            F.PL.Items.RemoveAt(2)
+            F.Dirs.Items.RemoveAt(2)
+            File.Delete(Path.Combine(Runner.Music, "Broken.mp3"))
+        End Try
+    End Sub
+
+    <Fact()> _
+    Public Sub ASavedStyleLoadsWithItsColours()
+        Try
+            Chat.Ask("c1 123456", "Color 1:")
+            Chat.Ask("c2 654321", "Color 2:")
+            Chat.Ask("ss mine", "Style Saved:")
+            Chat.Ask("c1 000000", "Color 1:")
+            Assert.Contains("<b>mine</b>", Chat.Ask("ls mine", "Style Loaded:"))
+            Assert.Equal({"123456", "654321"}, {Form1.c1, Form1.c2})
+        Finally
+            Form1.Config.Save("Settings", "style", "Default")
+            F.Style = New INI(Path.Combine(Runner.Folder, "Default.ini"))
+            Form1.c1 = F.Style.Read("Chatsends", "Color 1")
+            Form1.c2 = F.Style.Read("Chatsends", "Color 2")
+        End Try
+    End Sub
+
+    <Fact()> _
+    Public Sub IgnoringFindsPeopleInTheRoom()
+        Assert.Contains("<b>Bob Smith</b>", Chat.Ask("x bob", "Ignored:"))
+        Assert.Contains("<b>Bob Smith</b>", Chat.Ask("unx bob", "Unignored:"))
+        Assert.Contains("<b>nobody</b>", Chat.Ask("x nobody", "Unable To Find:"))
+    End Sub
+
+    <Fact()> _
+    Public Sub FreeSpaceIsThisMachines()
+        Dim free As String = Audio_Blast_2.DriveInfo.CDrive.ConvertFreeBytes(New IO.DriveInfo("/").AvailableFreeSpace)
+        Assert.Contains("<b>" & free & "</b>", Chat.Ask("free C", "Has"))
+        Chat.Ask("free Q", "Q:\</u> Is An Invalid Drive")
+    End Sub
+End Class
