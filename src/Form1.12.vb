@@ -278,14 +278,62 @@ err1:
         If WacUp = "test" Then
             Rennelin.Chatsend("working dawg")
         End If
+        ' The media player's commands stand alone after the trigger, as "n" or "vol?" when no
+        ' trigger is set.
+        If Not WacUp.StartsWith(trig.ToLower) Then Exit Sub
+        Try
+            Select Case WacUp.Substring(trig.Length)
+                Case "r" : random()
+                Case "p" : PlaySelected()
+                Case "n" : Nxt()
+                Case "b" : Bck()
+                Case "rfav" : rndfav()
+                Case "info" : info()
+                Case "plast" : CS2_ChatScan(CS2, New Axfscan.__K_Scan_ChatScanEvent(screenName, trig & "plast 1"))
+                Case "shuf" : SetPlayMode(2, "Shuffle")
+                Case "rep" : SetPlayMode(4, "Repeat")
+                Case "cont" : SetPlayMode(1, "Continuous")
+                Case "rev" : SetPlayMode(3, "Reverse")
+                Case "shuffav" : SetPlayMode(5, "Shuffle Favorites")
+                Case "none" : SetPlayMode(0, "None")
+                Case "stop" : Stp() : MediaSay("Stopped:", Song)
+                Case "pause" : Pause() : MediaSay("Paused:", Song)
+                Case "resume" : Resme() : MediaSay("Resumed:", Song)
+                Case "del" : DeleteTrack()
+                Case "ref" : ReloadMedia() : MediaSay("Media Reloaded:", Format(PL.Items.Count, "#,##0"))
+                Case "vol?" : MediaSay("Volume:", mp.settings.volume & "%")
+                Case "pos?" : MediaSay("Position:", Rennelin.ConvertTime(mp.Ctlcontrols.currentPosition))
+                Case "len?" : MediaSay("Length:", Rennelin.ConvertTime(mp.Ctlcontrols.currentItem.duration))
+                Case "size?" : MediaSay("Size:", Rennelin.FileSize1(mp.URL))
+                Case "media?" : MediaSay("Media:", Format(PL.Items.Count, "#,##0"))
+                Case "times?" : MediaSay("Played:", PlayTimes.Read("Play Times", Song, "0") & " Times")
+                Case "pt?" : MediaSay("Total Played:", Format(TPlayed, "#,##0"))
+                Case "brate?" : MediaSay("Bitrate:", Format(mp.network.bitRate, "#,###") & "Bps")
+                Case "type?" : MediaSay("Type:", Path.GetExtension(mp.URL))
+                Case "path?" : MediaSay("Path:", Dir)
+                Case "last?" : MediaSay("Last Played:", If(Last.Items.Count = 0, "None", Last.Items(Last.Items.Count - 1)))
+                Case "id3?" : MediaSay("Artist:", id3artist.Text, "Title:", id3title.Text, "Album:", id3album.Text, "Year:", id3year.Text, "Track:", id3track.Text, "Genre:", id3genre.Text, "Comment:", id3comments.Text)
+                Case "mp?" : MostPlayed(1)
+                Case "top 5?" : MostPlayed(5)
+                Case "addfav" : AddFavorite()
+                Case "xfav" : RemoveFavorite()
+                Case "favs" : SayFavorites()
+                Case "fav?" : MediaSay("Favorite:", If(LstFav.Items.Contains(Path.GetFileNameWithoutExtension(mp.URL)), "Yes", "No"))
+                Case "favs?" : MediaSay("Favorites:", LstFav.Items.Count)
+                Case "cpath" : Clipboard.SetText(mp.URL) : MediaSay("Copied:", mp.URL)
+            End Select
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub LoadPlayLists()
         ' Clearing first keeps a reload from adding the directory entries a second time. The
-        ' playlist box is emptied as well.
+        ' playlist box and its paths are emptied as well, so they stay paired.
         MyDirectorys.Clear()
         Rennelin.LoadAryLst(MyDirectorys, Application.StartupPath & "\Directories.lst")
         PL.Items.Clear()
+        Dirs.Items.Clear()
     End Sub
 #End Region
 

@@ -52,6 +52,21 @@ Public Class INI
         Return l(i).Substring(l(i).IndexOf("="c) + 1).Trim
     End Function
 
+    ''' <summary>The names of the section's keys, in the file's order.</summary>
+    Public Function Keys(ByVal Section As String) As List(Of String)
+        Dim k As New List(Of String)
+        Dim inside As Boolean = False
+        For Each l As String In Lines()
+            Dim s As String = SectionOf(l)
+            If s IsNot Nothing Then
+                inside = SameName(s, Section)
+            ElseIf inside AndAlso l.IndexOf("="c) > 0 Then
+                k.Add(l.Substring(0, l.IndexOf("="c)).Trim)
+            End If
+        Next
+        Return k
+    End Function
+
     Public Sub Save(ByVal Section As String, ByVal Key As String, ByVal Value As Object)
         Dim l As List(Of String) = Lines()
         Dim last As Integer
