@@ -6,6 +6,8 @@ Public Class PlayerTests
 
     <Fact()> _
     Public Sub PlayingATaggedTrackFillsTheTagsCountsItAndSaysTheLine()
+        Dim counts As New INI(Path.Combine(Runner.Folder, "PlayTimes.ini"))
+        counts.RemoveKey("Play Times", "Artist One - First Song")
         Dim line As String = Chat.Ask("p first", "Playing: ")
         Assert.Contains("Artist One - First Song", line)
         Assert.Contains("<b>128,000Bps</b>", line)
@@ -15,7 +17,7 @@ Public Class PlayerTests
         Assert.Contains("Played: <font color=#800000><b>1</b>", line)
         Assert.Equal({"Artist One", "First Song", "Best Of", "3", "17", "2007", "a comment"}, {F.id3artist.Text, F.id3title.Text, F.id3album.Text, F.id3track.Text, F.id3genre.Text, F.id3year.Text, F.id3comments.Text})
         Assert.Contains("Played: <font color=#800000><b>2</b>", Chat.Ask("p first", "Playing: "))
-        Assert.Equal("2", New INI(Path.Combine(Runner.Folder, "PlayTimes.ini")).Read("Play Times", "Artist One - First Song"))
+        Assert.Equal("2", counts.Read("Play Times", "Artist One - First Song"))
         F.Stp()
     End Sub
 
