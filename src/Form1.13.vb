@@ -178,6 +178,7 @@ Partial Public Class Form1
         End If
         Prefs.TextBox4.Text = Config.Read("Settings", "myspace", "")
         Prefs.TextBox3.Text = Config.Read("Settings", "MSN", "")
+        Prefs.TextBox1.Text = Config.Read("Settings", "WeatherGas", "")
         Prefs.Show()
     End Sub
 
@@ -197,6 +198,14 @@ Partial Public Class Form1
         ' rounds to even, so 215.5 becomes 216.
         Console1.ProgressBar1.Maximum = CInt(mp.currentMedia.duration)
         Console1.ProgressBar1.Value = CInt(mp.Ctlcontrols.currentPosition)
+    End Sub
+
+    ''' <summary>The command console's screen-name list, from sns.</summary>
+    Sub ConsoleAddSn()
+        Console1.ListBox1.Items.Clear()
+        For Each s As String In sns
+            Console1.ListBox1.Items.Add(s)
+        Next
     End Sub
 
 

@@ -240,6 +240,7 @@ Partial Public Class Form1
         Dim Medialibrary As String = Format((PL.Items.Count), "#,###")
         vc = GetVideoCard()
         Dim chkload As String = Config.Read("Settings", "Check Update", "")
+        CheckForLoadUpdate = CBool(chkload)
         If CheckForLoadUpdate = True Then
             checkloadupdate()
         End If

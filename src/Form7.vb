@@ -1,0 +1,40 @@
+''' <summary>
+''' The room owner's lists, a tab each, filled by Form1: operators (name and level, Ops.lst),
+''' immuned (name and "immune", Immuned.lst), ban words (BanWords.lst) and the user's screen names
+''' (Screennames.lst). Add puts TextBox1 (with the level in TextBox2 for an operator) on the tab
+''' shown, Remove takes off the selected entry, and the tab's file is written at once in the
+''' format Form1 loads it from.
+''' </summary>
+Public Class Form7
+    Private Sub SaveTab()
+        Select Case TabControl1.SelectedIndex
+            Case 0 : SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
+            Case 1 : SaveLvw(Application.StartupPath & "\Immuned.lst", ListView2, "@")
+            Case 2 : SaveList(Application.StartupPath & "\BanWords.lst", ListBox1)
+            Case 3 : SaveList(Application.StartupPath & "\Screennames.lst", ListBox2)
+        End Select
+    End Sub
+
+    Private Sub CustomGDIBtn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomGDIBtn1.Click
+        Dim entry As String = FixScreenName(TextBox1.Text)
+        If entry = "" Then Exit Sub
+        Select Case TabControl1.SelectedIndex
+            Case 0 : ListView1.Items.Add(New ListViewItem(New String() {entry, TextBox2.Text}))
+            Case 1 : ListView2.Items.Add(New ListViewItem(New String() {entry, "immune"}))
+            Case 2 : ListBox1.Items.Add(entry)
+            Case 3 : ListBox2.Items.Add(entry)
+        End Select
+        TextBox1.Clear()
+        SaveTab()
+    End Sub
+
+    Private Sub CustomGDIBtn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomGDIBtn2.Click
+        Select Case TabControl1.SelectedIndex
+            Case 0 : If ListView1.SelectedItems.Count > 0 Then ListView1.SelectedItems(0).Remove()
+            Case 1 : If ListView2.SelectedItems.Count > 0 Then ListView2.SelectedItems(0).Remove()
+            Case 2 : If ListBox1.SelectedIndex >= 0 Then ListBox1.Items.RemoveAt(ListBox1.SelectedIndex)
+            Case 3 : If ListBox2.SelectedIndex >= 0 Then ListBox2.Items.RemoveAt(ListBox2.SelectedIndex)
+        End Select
+        SaveTab()
+    End Sub
+End Class
