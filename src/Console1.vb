@@ -10,4 +10,12 @@ Public Class Console1
         Chatsend(TextBox1.Text)
         TextBox1.Clear()
     End Sub
+
+    ''' <summary>Form1 fills the screen names once, at load, so closing the console only hides it.</summary>
+    Private Sub Console1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Hide()
+        End If
+    End Sub
 End Class
