@@ -30,7 +30,9 @@ Public Class Updater
             ProgressBar1.Value = ProgressBar1.Maximum
             Label1.Text = "Update Downloaded: " & IO.Path.GetFileName(UpdateFile) & " (" & FileSize1(UpdateFile) & ")"
         Else
+            ' What was written of it is no program, so it is not kept.
             ProgressBar1.Value = 0
+            If IO.File.Exists(UpdateFile) Then IO.File.Delete(UpdateFile)
             Label1.Text = "Download Failed: " & e.Error.Message
         End If
         Client.Dispose()

@@ -159,6 +159,7 @@ Public Class FormsTests
             Chat.Pump(10, Function() u.Label1.Text.StartsWith("Download Failed"))
             Assert.StartsWith("Download Failed", u.Label1.Text)
             Assert.Equal(0, u.ProgressBar1.Value)
+            Assert.False(File.Exists(Path.Combine(Runner.Folder, "AudioBlast2 Update.exe")))
         Finally
             WebRequest.DefaultWebProxy = proxy
             u.Close()
