@@ -25,7 +25,7 @@ Public Module Runner
         Dim tests As New List(Of MethodInfo)
         For Each t As Type In GetType(Runner).Assembly.GetTypes()
             For Each m As MethodInfo In t.GetMethods()
-                If m.GetCustomAttributes(GetType(FactAttribute), False).Length > 0 AndAlso (args.Length = 0 OrElse Array.Exists(args, Function(a) m.Name.Contains(a))) Then tests.Add(m)
+                If m.GetCustomAttributes(GetType(FactAttribute), False).Length > 0 AndAlso (args.Length = 0 OrElse Array.Exists(args, Function(a) (m.DeclaringType.Name & "." & m.Name).Contains(a))) Then tests.Add(m)
             Next
         Next
         ' StartTests first (it starts the program), then the classes in name order, each one's
