@@ -6,6 +6,15 @@
 ''' format Form1 loads it from.
 ''' </summary>
 Public Class Form7
+    ''' <summary>
+    ''' The Operators/Immuned menu fills only the first two tabs; the other two are read here, so
+    ''' that saving one of them never writes a list that was not loaded.
+    ''' </summary>
+    Private Sub Form7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        LoadList(ListBox1, Application.StartupPath & "\BanWords.lst")
+        LoadList(ListBox2, Application.StartupPath & "\Screennames.lst")
+    End Sub
+
     Private Sub SaveTab()
         Select Case TabControl1.SelectedIndex
             Case 0 : SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
