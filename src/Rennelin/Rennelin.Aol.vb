@@ -110,4 +110,34 @@ Partial Public Module Rennelin
     Public Sub Startcap(ByVal Text As String)
         Aol.SetCaption("start", Text)
     End Sub
+
+    ''' <summary>Signs the screen name off America Online.</summary>
+    Public Sub SignOff()
+        Aol.Record("sign off")
+    End Sub
+
+    ''' <summary>Clears the chat window (for the user only).</summary>
+    Public Sub ClearChat()
+        Aol.ClearChat()
+    End Sub
+
+    ''' <summary>Opens a mailbox: "new", "sent" or "old".</summary>
+    Public Sub OpenMail(ByVal Box As String)
+        Aol.Record("open " & Box & " mail")
+    End Sub
+
+    ''' <summary>Hides or shows AOL's welcome screen.</summary>
+    Public Sub WelcomeScreen(ByVal Visible As Boolean)
+        Aol.Record(If(Visible, "show", "hide") & " welcome screen")
+    End Sub
+
+    ''' <summary>When the screen name signed on.</summary>
+    Public Function SignOnTime() As Date
+        Return Aol.SignOnTime()
+    End Function
+
+    ''' <summary>The America Online client's version.</summary>
+    Public Function AolVersion() As String
+        Return Aol.Version()
+    End Function
 End Module

@@ -1,0 +1,161 @@
+Imports System.IO
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+#Region "Chatscan 5"
+
+    ''' <summary>
+    ''' One answer to a chat command, built as CS2_ChatScan builds its lines: the front ascii, the
+    ''' label, the value in bold and the back ascii.
+    ''' </summary>
+    Private Sub CmdSend(ByVal Label As String, ByVal Value As String)
+        Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1(Label) & " " & BoldIt("" & Value & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+    End Sub
+
+    ''' <summary>A switch as the answers name it.</summary>
+    Private Shared Function OnOff(ByVal Value As Boolean) As String
+        If Value Then Return "On"
+        Return "Off"
+    End Function
+
+    ''' <summary>Days, hours and minutes as the answers show a span of time.</summary>
+    Private Shared Function Dhm(ByVal Days As Integer, ByVal Hours As Integer, ByVal Minutes As Integer) As String
+        Return Days & " Days, " & Hours & " Hours, " & Minutes & " Minutes"
+    End Function
+
+    ''' <summary>Windows' uptime in UTtmr's fields, each second.</summary>
+    Private Sub UTtmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UTtmr.Tick
+        Dim t As TimeSpan = TimeSpan.FromMilliseconds(Environment.TickCount)
+        dayz = t.Days
+        hourz = t.Hours
+        minz = t.Minutes
+        countz = t.Seconds
+    End Sub
+
+    ''' <summary>The label and value of one computer command, Nothing for another line.</summary>
+    Private Function ComputerLine(ByVal Cmd As String) As String()
+        Select Case Cmd
+            Case "ram?"
+                Return New String() {"Memory:", Format(My.Computer.Info.AvailablePhysicalMemory / 1048576, "#,##0") & " MB Free Of " & Format(My.Computer.Info.TotalPhysicalMemory / 1048576, "#,##0") & " MB"}
+            Case "video?"
+                Return New String() {"Video Card:", vc}
+            Case "sound?"
+                Return New String() {"Sound Card:", scard}
+            Case "cpu?"
+                Return New String() {"Processor:", proc1}
+            Case "res?"
+                Return New String() {"Resolution:", Screen.PrimaryScreen.Bounds.Width & "x" & Screen.PrimaryScreen.Bounds.Height}
+            Case "cname?"
+                Return New String() {"Computer Name:", My.Computer.Name}
+            Case "os?"
+                Return New String() {"Operating System:", My.Computer.Info.OSFullName & " " & My.Computer.Info.OSVersion}
+            Case "ut"
+                Return New String() {"Uptime:", Dhm(dayz, hourz, minz)}
+            Case "recut"
+                Rennelin.RecordUptime(Environment.TickCount)
+                Return New String() {"Record Uptime:", Dhm(Val(Config.Read("Uptime", "Days", "")), Val(Config.Read("Uptime", "Hours", "")), Val(Config.Read("Uptime", "Minutes", "")))}
+            Case "boot?"
+                Return New String() {"Last Boot:", Now.Subtract(New TimeSpan(dayz, hourz, minz, 0)).ToString("g")}
+        End Select
+        Return Nothing
+    End Function
+
+    ''' <summary>Text appearance, room owner and computer commands without arguments.</summary>
+    Private Sub CS5_ChatScan(ByVal sender As Object, ByVal e As Axfscan.__K_Scan_ChatScanEvent) Handles CS5.ChatScan
+        If Rennelin.IsUserScreenName(e.screenName) = False Then Exit Sub
+        Dim WacUp As String = e.what_Said.ToLower
+        If Not WacUp.StartsWith(trig.ToLower) Then Exit Sub
+        Dim Cmd As String = WacUp.Substring(Len(trig))
+
+        Select Case Cmd
+
+#Region "Text Appearance"
+            Case "asc none"
+                Config.Save("Settings", "Ascii", "")
+                asc = Config.Read("Settings", "Ascii")
+                CmdSend("Front Ascii:", "Removed")
+            Case "eac none"
+                Config.Save("Settings", "EAscii", "")
+                eac = Config.Read("Settings", "EAscii")
+                CmdSend("Back Ascii:", "Removed")
+            Case "style?"
+                CmdSend("Style:", stylez)
+            Case "styles?"
+                CmdSend("Styles Saved:", Styles.Items.Count)
+            Case "rstyle"
+                If Styles.Items.Count = 0 Then
+                    CmdSend("Error:", "No Styles Saved")
+                Else
+                    ' Loads it as "ls" does with one match.
+                    Dim pick As String = Styles.Items(Rennelin.RandomNumber(Styles.Items.Count - 1, True))
+                    CS2_ChatScan(sender, New Axfscan.__K_Scan_ChatScanEvent(e.screenName, trig & "ls " & Rennelin.Ltrim(pick.ToLower)))
+                End If
+            Case "c1?"
+                CmdSend("Color 1:", c1)
+            Case "c2?"
+                CmdSend("Color 2:", c2)
+            Case "f1?"
+                CmdSend("Font 1:", f1)
+            Case "f2"
+                CmdSend("Font 2:", f2)
+            Case "cedit"
+                ChatsendEditorToolStripMenuItem_Click(Nothing, Nothing)
+                CmdSend("Viewing:", "Chatsend Editor")
+            Case "pcase", "lcase"
+                pcase1 = (Cmd = "pcase")
+                lcase1 = Not pcase1
+                Csends.Save("Settings", "Proper Case", pcase1)
+                Csends.Save("Settings", "Lower Case", lcase1)
+                CmdSend(If(pcase1, "Proper Case:", "Lower Case:"), "On")
+            Case "elite on", "elite off"
+                elite = (Cmd = "elite on")
+                Csends.Save("Settings", "Elite", elite)
+                CmdSend("Elite:", OnOff(elite))
+#End Region
+
+#Region "Room Owner"
+            Case "auto"
+                aban = Not aban
+                CmdSend("Auto Ban:", OnOff(aban))
+            Case "rgreet"
+                rgreet = Not rgreet
+                CmdSend("Room Greeter:", OnOff(rgreet))
+            Case "limit"
+                limit = Not limit
+                If limit Then CS4.ScanON()
+                CmdSend("Room Limiter:", OnOff(limit))
+            Case "ops?"
+                OpsImmunedToolStripMenuItem_Click(Nothing, Nothing)
+                CmdSend("Viewing:", "Operators")
+            Case "stats?"
+                Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & e.screenName & ":") & " " & Color1("Ejects:") & " " & BoldIt(Estats.Read("Ejects", e.screenName, "0")) & " " & Color1("Kicks:") & " " & BoldIt(Kstats.Read("Kicks", e.screenName, "0")) & " " & Color1("Allows:") & " " & BoldIt(Astats.Read("Allows", e.screenName, "0")) & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+            Case "cim"
+                ListView2.Items.Clear()
+                SaveLvw(Application.StartupPath & "\Immuned.lst", ListView2, "@")
+                CmdSend("Immuned List:", "Cleared")
+            Case "cop"
+                ListView1.Items.Clear()
+                SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
+                CmdSend("Operators List:", "Cleared")
+#End Region
+
+#Region "Computer Info"
+            Case "sys", "cinfo"
+                Dim all As String = ""
+                For Each c As String In New String() {"os?", "cpu?", "ram?", "video?", "sound?", "res?", "cname?"}
+                    Dim l() As String = ComputerLine(c)
+                    all = all & " " & Color1(l(0)) & " " & BoldIt("" & l(1) & "")
+                Next
+                Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & all & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+            Case Else
+                Dim line() As String = ComputerLine(Cmd)
+                If line IsNot Nothing Then CmdSend(line(0), line(1))
+#End Region
+
+        End Select
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,178 @@
+Imports RoomCtl
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+#Region "Chatscan 6"
+
+    ''' <summary>The program's run time in Weekz1 … Minz1, each minute.</summary>
+    Private Sub RunTime_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunTime.Tick
+        Minz1 += 1
+        If Minz1 = 60 Then Minz1 = 0 : Hourz1 += 1
+        If Hourz1 = 24 Then Hourz1 = 0 : Dayz1 += 1
+        If Dayz1 = 7 Then Dayz1 = 0 : Weekz1 += 1
+    End Sub
+
+    ''' <summary>America Online and general commands without arguments.</summary>
+    Private Sub CS6_ChatScan(ByVal sender As Object, ByVal e As Axfscan.__K_Scan_ChatScanEvent) Handles CS6.ChatScan
+        If Rennelin.IsUserScreenName(e.screenName) = False Then Exit Sub
+        Dim WacUp As String = e.what_Said.ToLower
+        If Not WacUp.StartsWith(trig.ToLower) Then Exit Sub
+
+        Select Case WacUp.Substring(Len(trig))
+
+#Region "AOL"
+            Case "msn?"
+                CmdSend("MSN:", Config.Read("Settings", "MSN", ""))
+            Case "myspace?"
+                CmdSend("MySpace:", "www.myspace.com/" & Config.Read("Settings", "myspace", ""))
+            Case "trig?"
+                CmdSend("Trigger:", trig)
+            Case "trigger none"
+                Config.Save("Settings", "Trigger", "")
+                trig = Config.Read("Settings", "Trigger")
+                CmdSend("Trigger:", "Removed")
+            Case "xidle"
+                IdleTmr.Enabled = False
+                If isend = True Then CmdSend("Idler:", "Stopped")
+            Case "vn"
+                Dim n As New Notes
+                LoadList(n.ListBox1, Application.StartupPath & "\notes.lst")
+                n.Show()
+                CmdSend("Viewing:", "Notes")
+            Case "notes?"
+                LoadList(ListBox3, Application.StartupPath & "\notes.lst")
+                CmdSend("Notes Saved:", ListBox3.Items.Count)
+            Case "sedit"
+                ScreennamesToolStripMenuItem_Click(Nothing, Nothing)
+                CmdSend("Viewing:", "Screenname Editor")
+            Case "ccoms on"
+                EnabledToolStripMenuItem3_Click(Nothing, Nothing)
+            Case "ccoms off"
+                DisabledToolStripMenuItem3_Click(Nothing, Nothing)
+            Case "censor on"
+                EnabledToolStripMenuItem5_Click(Nothing, Nothing)
+                CmdSend("Profanity Censor:", "On")
+            Case "censor off"
+                DisabledToolStripMenuItem5_Click(Nothing, Nothing)
+                CmdSend("Profanity Censor:", "Off")
+            Case "signoff"
+                CmdSend("Signing Off:", e.screenName)
+                Rennelin.SignOff()
+            Case "cc"
+                Rennelin.ClearChat()
+            Case "nmail"
+                Rennelin.OpenMail("new")
+                CmdSend("Viewing:", "New Mail")
+            Case "smail"
+                Rennelin.OpenMail("sent")
+                CmdSend("Viewing:", "Sent Mail")
+            Case "omail"
+                Rennelin.OpenMail("old")
+                CmdSend("Viewing:", "Old Mail")
+            Case "hw"
+                Rennelin.WelcomeScreen(False)
+                CmdSend("Welcome Screen:", "Hidden")
+            Case "sw"
+                Rennelin.WelcomeScreen(True)
+                CmdSend("Welcome Screen:", "Shown")
+            Case "ot"
+                Dim t As TimeSpan = Now - Rennelin.SignOnTime()
+                CmdSend("Online Time:", Dhm(t.Days, t.Hours, t.Minutes))
+            Case "aol?"
+                CmdSend("AOL Version:", Rennelin.AolVersion())
+#End Region
+
+#Region "General"
+            Case "time?"
+                CmdSend("Time:", Now.ToLongTimeString)
+            Case "date?"
+                CmdSend("Date:", Now.ToLongDateString)
+            Case "tz?"
+                CmdSend("Time Zone:", TimeZone.CurrentTimeZone.StandardName)
+            Case "coms"
+                Mnucmds_Click(Nothing, Nothing)
+                CmdSend("Viewing:", "Commands")
+            Case "coms?"
+                Dim count As Integer
+                Using f As New Form6
+                    For Each c As String In f.ListBox1.Items
+                        If Not c.Contains("(") Then count += 1
+                    Next
+                End Using
+                CmdSend("Commands:", count)
+            Case "hide"
+                HideToolStripMenuItem_Click(Nothing, Nothing)
+                CmdSend("Audio Blast 2:", "Hidden")
+            Case "show"
+                ShowToolStripMenuItem_Click(Nothing, Nothing)
+                CmdSend("Audio Blast 2:", "Shown")
+            Case "silent"
+                If wesend Then EnabledToolStripMenuItem_Click(Nothing, Nothing) Else DisabledToolStripMenuItem_Click(Nothing, Nothing)
+                CmdSend("Silent:", OnOff(Not wesend))
+            Case "isil"
+                isend = Not isend
+                CmdSend("Idler Silent:", OnOff(Not isend))
+            Case "apps"
+                ApplicationsManagerToolStripMenuItem_Click(Nothing, Nothing)
+                CmdSend("Viewing:", "Applications Manager")
+            Case "dirs"
+                FolderManagerToolStripMenuItem_Click(Nothing, Nothing)
+                CmdSend("Viewing:", "Folder Manager")
+            Case "console"
+                CommandConsoleToolStripMenuItem_Click_1(Nothing, Nothing)
+                CmdSend("Viewing:", "Command Console")
+            Case "prefs"
+                LoadPrefs()
+            Case "update?"
+                CheckUpdates()
+            Case "xit"
+                ExitApp()
+            Case "weather"
+                DefaultWeather(Config.Read("Settings", "WeatherGas", ""))
+            Case "gas"
+                DefaultGasPrices(Config.Read("Settings", "WeatherGas", ""))
+            Case "user?"
+                CmdSend("User:", Config.Read("Settings", "user", ""))
+            Case "rt?"
+                CmdSend("Run Time:", Weekz1 & " Weeks, " & Dhm(Dayz1, Hourz1, Minz1))
+            Case "btips on"
+                EnabledToolStripMenuItem4_Click(Nothing, Nothing)
+                CmdSend("Balloon Tips:", "On")
+            Case "btips off"
+                DisabledToolStripMenuItem4_Click(Nothing, Nothing)
+                CmdSend("Balloon Tips:", "Off")
+#End Region
+
+        End Select
+    End Sub
+
+#End Region
+
+#Region "Chatscan 4"
+
+    ''' <summary>
+    ''' The room limiter: while limit is on, someone who enters a room that then holds more people
+    ''' than Config.ini's Room Limit is ejected, unless an operator or immune.
+    ''' </summary>
+    Private Sub CS4_ChatScan(ByVal sender As Object, ByVal e As Axfscan.__K_Scan_ChatScanEvent) Handles CS4.ChatScan
+        If limit = False OrElse e.screenName <> "OnlineHost" Then Exit Sub
+        If Not e.what_Said.ToLower Like "* has entered the room*" Then Exit Sub
+        Dim entered As String = Rennelin.GetLeftOf(e.what_Said, " has entered the room")
+        rlimit = Config.Read("Settings", "Room Limit", "")
+        If Not IsNumeric(rlimit) Then Exit Sub
+        ' Each name is followed by a comma, so the upper bound is the number of people.
+        If UBound(Split(RoomControl.AddRoom(True), ",")) <= CInt(rlimit) Then Exit Sub
+        For Each lvi As ListViewItem In ListView1.Items
+            If Ltrim(lvi.Text).ToLower = Ltrim(entered).ToLower Then Exit Sub
+        Next
+        For Each lvi As ListViewItem In ListView2.Items
+            If Ltrim(lvi.Text).ToLower = Ltrim(entered).ToLower Then Exit Sub
+        Next
+        Dim eje As String = EjectUser(entered)
+        If eje <> "" Then CmdSend("Room Limit Reached, Ejected:", eje)
+    End Sub
+
+#End Region
+
+End Class
