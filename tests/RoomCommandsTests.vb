@@ -16,9 +16,10 @@ Public Class RoomCommandsTests
     <Fact()> _
     Public Sub AscNoneAndEacNoneEmptyTheAsciiAndSaveIt()
         Dim asc As String = Form1.asc, eac As String = Form1.eac
+        Form1.asc = "front{" : Form1.eac = "back}"
         Try
-            Assert.DoesNotContain(asc, Chat.Ask("asc none", "Front Ascii:"))
-            Assert.DoesNotContain(eac, Chat.Ask("eac none", "Back Ascii:"))
+            Assert.DoesNotContain("front{", Chat.Ask("asc none", "Front Ascii:"))
+            Assert.DoesNotContain("back}", Chat.Ask("eac none", "Back Ascii:"))
             Assert.Equal({"", ""}, {Form1.Config.Read("Settings", "Ascii", "x"), Form1.Config.Read("Settings", "EAscii", "x")})
         Finally
             Form1.asc = asc : Form1.eac = eac
@@ -136,22 +137,13 @@ Public Class RoomCommandsTests
 
     <Fact()> _
     Public Sub SwitchesAsTheirMenuItems()
-        Chat.Ask("silent", "Silent:")
-        Assert.False(Form1.wesend)
-        Chat.Ask("silent", "Silent:")
-        Assert.True(Form1.wesend)
-        Chat.Ask("isil", "Idler Silent:")
-        Assert.False(F.isend)
-        Chat.Ask("isil", "Idler Silent:")
-        Assert.True(F.isend)
-        Chat.Ask("censor on", "Profanity Censor:")
-        Assert.True(Form1.censor)
-        Chat.Ask("censor off", "Profanity Censor:")
-        Assert.False(Form1.censor)
-        Chat.Ask("btips on", "Balloon Tips:")
-        Assert.True(Form1.Balloon)
-        Chat.Ask("btips off", "Balloon Tips:")
-        Assert.False(Form1.Balloon)
+        Dim turned As New Dictionary(Of String, Func(Of Boolean)) From {{"silent", Function() Not Form1.wesend}, {"isil", Function() Not F.isend}, {"censor on", Function() Form1.censor}, {"btips on", Function() Form1.Balloon}}
+        For Each c As String In turned.Keys
+            Chat.Ask(c, "</b>")
+            Assert.True(turned(c)())
+            Chat.Ask(c.Replace(" on", " off"), "</b>")
+            Assert.False(turned(c)())
+        Next
         Chat.Ask("ccoms off", "Disabled")
         Chat.Ask("ccoms on", "Enabled")
         F.IdleTmr.Enabled = True
