@@ -105,7 +105,7 @@ Public Class RoomCommandsTests
             Assert.Contains("<b>Off</b>", Chat.Ask("limit", "Room Limiter:"))
             F.ListView2.Items.Clear()
             File.WriteAllText(Path.Combine(Aol, "room.txt"), room)
-            Form1.Config.RemoveKey("Settings", "Room Limit")
+            Form1.Config.RemoveKey("Settings", "Room Limit") : Form1.rlimit = Nothing
         End Try
     End Sub
 
