@@ -286,7 +286,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
             Next
-            If rgreet Then Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & entered & "") & " " & Color1("Welcome To") & " " & BoldIt("" & Me.Name & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+            If rgreet Then Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & entered & "") & " " & Color1("Welcome To") & " " & BoldIt("" & room & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
         End If
 
         For Each s As String In BanWords.Items
