@@ -16,12 +16,29 @@ Public Class EventsTests
         Raise(button, "OnClick", EventArgs.Empty)
     End Sub
 
+    ''' <summary>The play counts as they were, so the tracks played here leave them unchanged.</summary>
+    Private Shared Function KeepCounts() As Dictionary(Of String, String)
+        Dim kept As New Dictionary(Of String, String)
+        For Each n As String In {"PlayTimes.ini", "Timez.ini"}
+            Dim f As String = IO.Path.Combine(Runner.Folder, n)
+            kept(f) = If(IO.File.Exists(f), IO.File.ReadAllText(f), Nothing)
+        Next
+        Return kept
+    End Function
+
+    Private Shared Sub PutBack(ByVal kept As Dictionary(Of String, String))
+        For Each k As KeyValuePair(Of String, String) In kept
+            If k.Value Is Nothing Then IO.File.Delete(k.Key) Else IO.File.WriteAllText(k.Key, k.Value)
+        Next
+    End Sub
+
     Private Sub SelectSecondSong()
         F.PL.SelectedIndex = F.PL.Items.IndexOf("Second Song")
     End Sub
 
     <Fact()> _
     Public Sub PlayPauseResumeStopNextAndBackButtonsWithTheLengthAndPauseImage()
+        Dim kept As Dictionary(Of String, String) = KeepCounts()
         Try
             SelectSecondSong()
             Click(F.btnPlay)
@@ -35,6 +52,7 @@ Public Class EventsTests
             Click(F.btnPlay)
             Assert.Equal(WMPLib.WMPPlayState.wmppsPlaying, F.mp.playState)
             Assert.True(F.ps1 >= 1 And F.mp.Ctlcontrols.currentPosition >= F.ps1)
+            Assert.Empty(Chat.Answers())
             Raise(F.postmr, "OnTick", EventArgs.Empty)
             Click(F.btnStop)
             Assert.Equal(WMPLib.WMPPlayState.wmppsStopped, F.mp.playState)
@@ -46,6 +64,7 @@ Public Class EventsTests
             Assert.Contains("<b>Second Song</b>", Chat.WaitFor("Back: "))
         Finally
             F.Stp()
+            PutBack(kept)
         End Try
     End Sub
 
@@ -96,6 +115,7 @@ Public Class EventsTests
 
     <Fact()> _
     Public Sub ContinuousModeFollowsAnEndedTrackWithTheNext()
+        Dim kept As Dictionary(Of String, String) = KeepCounts()
         Try
             SelectSecondSong()
             F.ContinuousToolStripMenuItem.PerformClick()
@@ -105,6 +125,7 @@ Public Class EventsTests
         Finally
             F.NoneToolStripMenuItem.PerformClick()
             F.Stp()
+            PutBack(kept)
         End Try
     End Sub
 
