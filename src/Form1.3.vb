@@ -30,7 +30,7 @@ Partial Public Class Form1
         Bck()
     End Sub
 
-    ''' <summary>A left click opens the menu under the button; the right button's press opens it below.</summary>
+    ''' <summary>A click opens the menu under the button; a right click leaves it where MouseDown opened it.</summary>
     Private Sub btnMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenu.Click
         If TypeOf e Is MouseEventArgs AndAlso CType(e, MouseEventArgs).Button = MouseButtons.Right Then Exit Sub
         ContextMenuStrip1.Show(btnMenu, New Point(0, btnMenu.Height))
