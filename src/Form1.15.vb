@@ -24,15 +24,6 @@ Partial Public Class Form1
         Return Days & " Days, " & Hours & " Hours, " & Minutes & " Minutes"
     End Function
 
-    ''' <summary>Windows' uptime in UTtmr's fields, each second.</summary>
-    Private Sub UTtmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UTtmr.Tick
-        Dim t As TimeSpan = TimeSpan.FromMilliseconds(Environment.TickCount)
-        dayz = t.Days
-        hourz = t.Hours
-        minz = t.Minutes
-        countz = t.Seconds
-    End Sub
-
     ''' <summary>The label and value of one computer command, Nothing for another line.</summary>
     Private Function ComputerLine(ByVal Cmd As String) As String()
         Select Case Cmd

@@ -5,14 +5,6 @@ Partial Public Class Form1
 
 #Region "Chatscan 6"
 
-    ''' <summary>The program's run time in Weekz1 … Minz1, each minute.</summary>
-    Private Sub RunTime_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunTime.Tick
-        Minz1 += 1
-        If Minz1 = 60 Then Minz1 = 0 : Hourz1 += 1
-        If Hourz1 = 24 Then Hourz1 = 0 : Dayz1 += 1
-        If Dayz1 = 7 Then Dayz1 = 0 : Weekz1 += 1
-    End Sub
-
     ''' <summary>America Online and general commands without arguments.</summary>
     Private Sub CS6_ChatScan(ByVal sender As Object, ByVal e As Axfscan.__K_Scan_ChatScanEvent) Handles CS6.ChatScan
         If Rennelin.IsUserScreenName(e.screenName) = False Then Exit Sub
