@@ -377,7 +377,7 @@ Partial Public Class Form1
             sends = Replace(sends, "{c2}", "<font color=#" & c2 & ">")
             sends = Replace(sends, "{af}", "<font face=" & Chr(34) & af & Chr(34) & ">")
             sends = Replace(sends, "{ac}", "<font color=#" & ac & ">")
-            sends = Replace(sends, "{len}", "" & len1 & "")
+            sends = Replace(sends, "{len}", "" & ConvertTime(mp.Ctlcontrols.currentItem.duration) & "")
             sends = Replace(sends, "{size}", "" & ftpth & "")
             sends = Replace(sends, "{asc}", "" & asc & "")
             sends = Replace(sends, "{mode}", "Playing")

@@ -88,7 +88,7 @@ Partial Public Class Form1
             parsed = Replace(parsed, "{af}", "<font face=""" & af & """>")
             parsed = Replace(parsed, "{ac}", "<font color=#" & ac & ">")
 
-            parsed = Replace(parsed, "{len}", "" & len1 & "")
+            parsed = Replace(parsed, "{len}", "" & time & "")
             parsed = Replace(parsed, "{size}", "" & bytes & "")
 
             parsed = Replace(parsed, "{asc}", "" & asc & "")

@@ -12,6 +12,7 @@ Public Class PlayerTests
         Assert.Contains("Artist One - First Song", line)
         Assert.Contains("<b>128,000Bps</b>", line)
         Assert.Contains("<b>0.05 MB</b>", line)
+        Assert.Contains("Length: <font color=#800000><b>0:03</b>", line)
         Assert.Contains("<font color=#000080>", line)
         Assert.DoesNotContain("{", line)
         Assert.Contains("Played: <font color=#800000><b>1</b>", line)
