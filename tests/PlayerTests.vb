@@ -50,8 +50,9 @@ Public Class PlayerTests
         Finally
             Form1.Config.Save("Settings", "style", "Default")
             F.Style = New INI(Path.Combine(Runner.Folder, "Default.ini"))
-            Form1.c1 = F.Style.Read("Chatsends", "Color 1")
-            Form1.c2 = F.Style.Read("Chatsends", "Color 2")
+            Dim r As Func(Of String, String) = Function(key) F.Style.Read("Chatsends", key)
+            Form1.c1 = r("Color 1") : Form1.c2 = r("Color 2") : Form1.sc = r("Sep Color") : Form1.f1 = r("Font 1") : Form1.f2 = r("Font 2") : Form1.sf = r("Sep Font")
+            Form1.af = r("Ascii Font") : Form1.ac = r("Ascii Color") : Form1.asc = r("Ascii") : Form1.ef = r("EAscii Font") : Form1.ec = r("EAscii Color") : Form1.eac = r("EAscii")
         End Try
     End Sub
 
