@@ -39,6 +39,25 @@ Public Class PlayerTests
     End Sub
 
     <Fact()> _
+    Public Sub TheCensorMasksWholeProfaneWordsInWhatIsSaid()
+        Dim track As String = Path.Combine(Runner.Music, "Damn Classic.mp3")
+        File.Copy(Path.Combine(Runner.Music, "Second Song.mp3"), track)
+        F.PL.Items.Add("Damn Classic")
+        F.Dirs.Items.Add(track)
+        F.EnabledToolStripMenuItem5.PerformClick()
+        Try
+            Assert.Contains("<b>**** Classic</b>", Chat.Ask("p damn", "Playing: "))
+            Assert.Equal("Damn Classic", F.Last.Items(F.Last.Items.Count - 1))
+        Finally
+            F.DisabledToolStripMenuItem5.PerformClick()
+            F.Stp()
+            F.PL.Items.RemoveAt(2)
+            F.Dirs.Items.RemoveAt(2)
+            File.Delete(track)
+        End Try
+    End Sub
+
+    <Fact()> _
     Public Sub ASavedStyleLoadsWithItsColours()
         Try
             Chat.Ask("c1 123456", "Color 1:")
