@@ -78,9 +78,9 @@ Partial Public Class Form1
                 If Styles.Items.Count = 0 Then
                     CmdSend("Error:", "No Styles Saved")
                 Else
-                    ' Loads it as "ls" does with one match.
-                    Dim pick As String = Styles.Items(Rennelin.RandomNumber(Styles.Items.Count - 1, True))
-                    CS2_ChatScan(sender, New Axfscan.__K_Scan_ChatScanEvent(e.screenName, trig & "ls " & Rennelin.Ltrim(pick.ToLower)))
+                    ' Loads it as "ls" does with one match, even when its name is part of another's.
+                    sty.Clear() : sty.Add(Styles.Items(Rennelin.RandomNumber(Styles.Items.Count - 1, True)))
+                    CS2_ChatScan(sender, New Axfscan.__K_Scan_ChatScanEvent(e.screenName, trig & "s 1"))
                 End If
             Case "c1?"
                 CmdSend("Color 1:", c1)
@@ -120,6 +120,8 @@ Partial Public Class Form1
                 OpsImmunedToolStripMenuItem_Click(Nothing, Nothing)
                 CmdSend("Viewing:", "Operators")
             Case "stats?"
+                ' CS3 already answers an operator's own "stats?" in the user's room.
+                If e.what_Said = "stats?" AndAlso RoomCtl.RoomControl.RoomOwner() AndAlso ListView1.Items.Cast(Of ListViewItem).Any(Function(l) Ltrim(l.Text) = Ltrim(e.screenName)) Then Exit Sub
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & e.screenName & ":") & " " & Color1("Ejects:") & " " & BoldIt(Estats.Read("Ejects", e.screenName, "0")) & " " & Color1("Kicks:") & " " & BoldIt(Kstats.Read("Kicks", e.screenName, "0")) & " " & Color1("Allows:") & " " & BoldIt(Astats.Read("Allows", e.screenName, "0")) & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             Case "cim"
                 ListView2.Items.Clear()
@@ -134,7 +136,7 @@ Partial Public Class Form1
 #Region "Computer Info"
             Case "sys", "cinfo"
                 Dim all As String = ""
-                For Each c As String In New String() {"os?", "cpu?", "ram?", "video?", "sound?", "res?", "cname?"}
+                For Each c As String In New String() {"os?", "cpu?", "ram?", "video?", "sound?", "res?", "cname?", "ut", "recut", "boot?"}
                     Dim l() As String = ComputerLine(c)
                     all = all & " " & Color1(l(0)) & " " & BoldIt("" & l(1) & "")
                 Next

@@ -35,7 +35,7 @@ Public Class RoomCommandsTests
         Assert.Contains("<b>" & Form1.f2 & "</b>", Chat.Ask("f2", "Font 2:"))
         Dim saved As New List(Of Object)(F.Styles.Items.Cast(Of Object)())
         F.Styles.Items.Clear()
-        F.Styles.Items.Add("Default")
+        F.Styles.Items.AddRange({"Default", "Default"})
         Try
             Assert.Contains("<b>Default</b>", Chat.Ask("rstyle", "Style Loaded:"))
         Finally
@@ -65,11 +65,18 @@ Public Class RoomCommandsTests
         Assert.Contains("<b>Off</b>", Chat.Ask("auto", "Auto Ban:"))
         Assert.Contains("<b>On</b>", Chat.Ask("rgreet", "Room Greeter:"))
         Assert.Contains("<b>Off</b>", Chat.Ask("rgreet", "Room Greeter:"))
+        F.ListView1.Items.Add(Runner.User)
         Chat.Ask("stats?", Runner.User & ":</b>")
+        Chat.Pump(1)
+        Assert.Equal(1, Chat.Answers().Count)
         F.ListView2.Items.Add("Somebody")
-        Chat.Ask("cim", "Immuned List:")
-        Assert.Equal(0, F.ListView2.Items.Count)
-        Assert.Equal("", File.ReadAllText(Path.Combine(Runner.Folder, "Immuned.lst")).Trim())
+        For Each c As String In {"cim", "cop"}
+            Chat.Ask(c, "List:")
+        Next
+        Assert.Equal({0, 0}, {F.ListView1.Items.Count, F.ListView2.Items.Count})
+        For Each l As String In {"Immuned.lst", "Ops.lst"}
+            Assert.Equal("", File.ReadAllText(Path.Combine(Runner.Folder, l)).Trim())
+        Next
         Chat.Ask("ops?", "Operators")
         Shown(Of Form7)().Close()
     End Sub
@@ -79,6 +86,7 @@ Public Class RoomCommandsTests
         Dim sys As String = Chat.Ask("sys", "Memory:")
         Assert.Contains("<b>" & Screen.PrimaryScreen.Bounds.Width & "x" & Screen.PrimaryScreen.Bounds.Height & "</b>", sys)
         Assert.Contains("<b>" & Environment.MachineName & "</b>", sys)
+        Assert.Contains("Last Boot:", sys)
         Chat.Pump(1.2)
         Assert.Contains(" Minutes</b>", Chat.Ask("ut", "Uptime:"))
         Chat.Ask("recut", "Record Uptime:")
