@@ -5,12 +5,9 @@ Partial Public Class Form1
 
 #Region "Chatscan 5"
 
-    ''' <summary>
-    ''' One answer to a chat command, built as CS2_ChatScan builds its lines: the front ascii, the
-    ''' label, the value in bold and the back ascii.
-    ''' </summary>
+    ''' <summary>One answer to a chat command: the label and the value in bold, as MediaSay says them.</summary>
     Private Sub CmdSend(ByVal Label As String, ByVal Value As String)
-        Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1(Label) & " " & BoldIt("" & Value & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+        MediaSay(Label, Value)
     End Sub
 
     ''' <summary>A switch as the answers name it.</summary>
@@ -135,12 +132,11 @@ Partial Public Class Form1
 
 #Region "Computer Info"
             Case "sys", "cinfo"
-                Dim all As String = ""
+                Dim all As New List(Of String)
                 For Each c As String In New String() {"os?", "cpu?", "ram?", "video?", "sound?", "res?", "cname?", "ut", "recut", "boot?"}
-                    Dim l() As String = ComputerLine(c)
-                    all = all & " " & Color1(l(0)) & " " & BoldIt("" & l(1) & "")
+                    all.AddRange(ComputerLine(c))
                 Next
-                Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & all & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+                MediaSay(all.ToArray())
             Case Else
                 Dim line() As String = ComputerLine(Cmd)
                 If line IsNot Nothing Then CmdSend(line(0), line(1))
