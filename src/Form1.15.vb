@@ -5,12 +5,9 @@ Partial Public Class Form1
 
 #Region "Chatscan 5"
 
-    ''' <summary>
-    ''' One answer to a chat command, built as CS2_ChatScan builds its lines: the front ascii, the
-    ''' label, the value in bold and the back ascii.
-    ''' </summary>
+    ''' <summary>One answer to a chat command: the label and the value in bold, as MediaSay says them.</summary>
     Private Sub CmdSend(ByVal Label As String, ByVal Value As String)
-        Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1(Label) & " " & BoldIt("" & Value & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+        MediaSay(Label, Value)
     End Sub
 
     ''' <summary>A switch as the answers name it.</summary>
@@ -78,9 +75,9 @@ Partial Public Class Form1
                 If Styles.Items.Count = 0 Then
                     CmdSend("Error:", "No Styles Saved")
                 Else
-                    ' Loads it as "ls" does with one match.
-                    Dim pick As String = Styles.Items(Rennelin.RandomNumber(Styles.Items.Count - 1, True))
-                    CS2_ChatScan(sender, New Axfscan.__K_Scan_ChatScanEvent(e.screenName, trig & "ls " & Rennelin.Ltrim(pick.ToLower)))
+                    ' Loads it as "ls" does with one match, even when its name is part of another's.
+                    sty.Clear() : sty.Add(Styles.Items(Rennelin.RandomNumber(Styles.Items.Count - 1, True)))
+                    CS2_ChatScan(sender, New Axfscan.__K_Scan_ChatScanEvent(e.screenName, trig & "s 1"))
                 End If
             Case "c1?"
                 CmdSend("Color 1:", c1)
@@ -120,6 +117,8 @@ Partial Public Class Form1
                 OpsImmunedToolStripMenuItem_Click(Nothing, Nothing)
                 CmdSend("Viewing:", "Operators")
             Case "stats?"
+                ' CS3 already answers an operator's own "stats?" in the user's room.
+                If e.what_Said = "stats?" AndAlso RoomCtl.RoomControl.RoomOwner() AndAlso ListView1.Items.Cast(Of ListViewItem).Any(Function(l) Ltrim(l.Text) = Ltrim(e.screenName)) Then Exit Sub
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & e.screenName & ":") & " " & Color1("Ejects:") & " " & BoldIt(Estats.Read("Ejects", e.screenName, "0")) & " " & Color1("Kicks:") & " " & BoldIt(Kstats.Read("Kicks", e.screenName, "0")) & " " & Color1("Allows:") & " " & BoldIt(Astats.Read("Allows", e.screenName, "0")) & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             Case "cim"
                 ListView2.Items.Clear()
@@ -133,12 +132,11 @@ Partial Public Class Form1
 
 #Region "Computer Info"
             Case "sys", "cinfo"
-                Dim all As String = ""
-                For Each c As String In New String() {"os?", "cpu?", "ram?", "video?", "sound?", "res?", "cname?"}
-                    Dim l() As String = ComputerLine(c)
-                    all = all & " " & Color1(l(0)) & " " & BoldIt("" & l(1) & "")
+                Dim all As New List(Of String)
+                For Each c As String In New String() {"os?", "cpu?", "ram?", "video?", "sound?", "res?", "cname?", "ut", "recut", "boot?"}
+                    all.AddRange(ComputerLine(c))
                 Next
-                Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & all & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+                MediaSay(all.ToArray())
             Case Else
                 Dim line() As String = ComputerLine(Cmd)
                 If line IsNot Nothing Then CmdSend(line(0), line(1))
