@@ -572,6 +572,7 @@ Partial Public Class Form1
             Dim iol() As String = Split(e.what_Said, ", ")
             rsn = iol(0)
             int1 = iol(1)
+            mins = 0
             Me.IdleTmr.Enabled = True
             If isend = True Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Idler Started:") & " " & BoldIt("" & iol(0) & "") & " " & Color1("Interval:") & " " & BoldIt("" & iol(1) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")

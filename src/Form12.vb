@@ -27,11 +27,7 @@ Public Class Form12
     End Sub
 
     Private Sub CustomGDIBtn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomGDIBtn2.Click
-        Select Case TabControl1.SelectedIndex
-            Case 0 : If ListView1.SelectedItems.Count > 0 Then ListView1.SelectedItems(0).Remove()
-            Case 1 : If ListView2.SelectedItems.Count > 0 Then ListView2.SelectedItems(0).Remove()
-            Case 2 : If ListBox1.SelectedIndex >= 0 Then ListBox1.Items.RemoveAt(ListBox1.SelectedIndex)
-        End Select
+        RemoveSelected(TabControl1.SelectedTab.Controls(0))
         SaveTab()
     End Sub
 

@@ -20,7 +20,7 @@ Public Class Prefs
     End Sub
 
     Private Sub CustomGDIBtn3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomGDIBtn3.Click
-        If ListBox1.SelectedIndex >= 0 Then ListBox1.Items.RemoveAt(ListBox1.SelectedIndex)
+        RemoveSelected(ListBox1)
     End Sub
 
     Private Sub CustomGDIBtn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomGDIBtn1.Click

@@ -54,6 +54,7 @@ Public Class EventsTests
             Assert.True(F.ps1 >= 1 And F.mp.Ctlcontrols.currentPosition >= F.ps1)
             Assert.Empty(Chat.Answers())
             Raise(F.postmr, "OnTick", EventArgs.Empty)
+            Assert.Equal("0:03", GetType(Form1).GetField("len1", Hidden).GetValue(F))
             Click(F.btnStop)
             Assert.Equal(WMPLib.WMPPlayState.wmppsStopped, F.mp.playState)
             Click(F.btnNext)
@@ -132,7 +133,7 @@ Public Class EventsTests
     <Fact()> _
     Public Sub IdlerSaysTheReasonAndMinutesEachInterval()
         Try
-            Form1.mins = 0
+            Form1.mins = 7 ' an earlier idler's count, which a new idler starts over
             Chat.Ask("idle brb, 1", "Idler Started:")
             Raise(F.IdleTmr, "OnTick", EventArgs.Empty)
             Dim line As String = Chat.WaitFor("Idle:")

@@ -138,11 +138,16 @@ Public Class FormsTests
     End Sub
 
     <Fact()> _
-    Public Sub NotesKeepEveryNoteSaid()
+    Public Sub NotesKeepEveryNoteSaidAndVnListsThem()
         Try
             Chat.Ask("sn buy milk", "Added")
             Assert.Contains("<b>2:</b>", Chat.Ask("sn call Ann", "Added"))
             Assert.Equal({"buy milk", "call Ann"}, Lst("notes.lst"))
+            Chat.Ask("vn", "Viewing:")
+            Dim n As Notes = Shown(Of Notes)()
+            Dim listed() As String = n.ListBox1.Items.Cast(Of String)().ToArray()
+            n.Close()
+            Assert.Equal({"buy milk", "call Ann"}, listed)
         Finally
             File.Delete(Path.Combine(Runner.Folder, "notes.lst"))
         End Try

@@ -146,6 +146,17 @@ Partial Public Module Rennelin
         File.WriteAllLines(FilePath, lines.ToArray())
     End Sub
 
+    ''' <summary>Takes the selected entry, if any, off a ListView or a ListBox.</summary>
+    Public Sub RemoveSelected(ByVal List As Control)
+        If TypeOf List Is ListView Then
+            Dim v As ListView = List
+            If v.SelectedItems.Count > 0 Then v.SelectedItems(0).Remove()
+        Else
+            Dim b As ListBox = List
+            If b.SelectedIndex >= 0 Then b.Items.RemoveAt(b.SelectedIndex)
+        End If
+    End Sub
+
     ''' <summary>Drops repeated items, keeping the first of each.</summary>
     Public Sub KillDupes(ByVal List As ListBox)
         For i As Integer = List.Items.Count - 1 To 0 Step -1
