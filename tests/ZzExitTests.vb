@@ -1,11 +1,16 @@
-''' <summary>The exit, last of all: it closes the program.</summary>
+Imports System.Reflection
+
+''' <summary>The exits, last of all: they close the program.</summary>
 Public Class ZzExitTests
     <Fact()> _
-    Public Sub ExitSaysTheUnloadAndSavesTheCountsAndTheRecordUptime()
-        Form1.Config.Save("Uptime", "Days", "999")
-        Form1.GlobalForm.ExitToolStripMenuItem.PerformClick()
-        Assert.Contains("Unload <b><u>#1</b></u>", Chat.Lines().Last())
-        Assert.Equal({"1", "999"}, {Form1.Config.Read("Settings", "UnLoads"), Form1.Config.Read("Uptime", "Days")})
+    Public Sub ExitsSayTheUnloadAndSaveTheCountsAndTheRecordUptime()
+        Dim F As Form1 = Form1.GlobalForm
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.btnX, {EventArgs.Empty})
+        Assert.Contains("Unload <u><font color=#800000><b>#1</b></u>", Chat.Lines().Last())
         Assert.Equal(CStr(Form1.Weekz1), Form1.Timez.Read("Run Times", "Weeks"))
+        Form1.Config.Save("Uptime", "Days", "999")
+        F.ExitToolStripMenuItem.PerformClick()
+        Assert.Contains("Unload <b><u>#2</b></u>", Chat.Lines().Last())
+        Assert.Equal({"2", "999"}, {Form1.Config.Read("Settings", "UnLoads"), Form1.Config.Read("Uptime", "Days")})
     End Sub
 End Class
