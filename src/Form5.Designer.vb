@@ -40,7 +40,7 @@ Partial Class Form5
         Me.Controls.Add(Me.ListBox1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "Form5"
-        Me.Text = "Matches - Double Click To Play"
+        Me.Text = "Matches"
         Me.TopMost = True
         Me.ResumeLayout(False)
 

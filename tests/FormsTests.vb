@@ -42,15 +42,11 @@ Public Class FormsTests
     End Sub
 
     <Fact()> _
-    Public Sub MatchesListThePlayedTrackOnADoubleClick()
+    Public Sub MatchesOfPAreListed()
         Chat.Ask("p song", "Matches Found For")
         Dim m As Form5 = Shown(Of Form5)()
         Assert.Equal(F.PL.Items.Cast(Of String)(), m.ListBox1.Items.Cast(Of String)())
-        m.ListBox1.SelectedItem = "Second Song"
-        Raise(m.ListBox1, "OnDoubleClick", EventArgs.Empty)
-        Assert.True(m.IsDisposed)
-        Assert.Equal("Second Song", F.PL.SelectedItem)
-        F.Stp()
+        m.Close()
     End Sub
 
     <Fact()> _
