@@ -177,22 +177,18 @@ Partial Public Module Rennelin
         Return False
     End Function
 
-    Private Sub SaveUptime(ByVal Ticks As Integer)
+    ''' <summary>Windows' uptime (milliseconds) as days, hours and minutes in Config.ini's [Uptime].</summary>
+    Public Sub SaveUT(ByVal Ticks As Integer)
         Dim t As TimeSpan = TimeSpan.FromMilliseconds(Ticks)
         Form1.Config.Save("Uptime", "Days", t.Days)
         Form1.Config.Save("Uptime", "Hours", t.Hours)
         Form1.Config.Save("Uptime", "Minutes", t.Minutes)
     End Sub
 
-    ''' <summary>Windows' uptime (milliseconds) as days, hours and minutes in Config.ini's [Uptime].</summary>
-    Public Sub SaveUT(ByVal Ticks As Integer)
-        SaveUptime(Ticks)
-    End Sub
-
     ''' <summary>Keeps the longest uptime seen in Config.ini's [Uptime].</summary>
     Public Sub RecordUptime(ByVal Ticks As Integer)
         Dim c As INI = Form1.Config
         Dim stored As Double = Val(c.Read("Uptime", "Days", "")) * 1440 + Val(c.Read("Uptime", "Hours", "")) * 60 + Val(c.Read("Uptime", "Minutes", ""))
-        If Int(Ticks / 60000) > stored Then SaveUptime(Ticks)
+        If Int(Ticks / 60000) > stored Then SaveUT(Ticks)
     End Sub
 End Module
