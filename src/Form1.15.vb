@@ -5,11 +5,6 @@ Partial Public Class Form1
 
 #Region "Chatscan 5"
 
-    ''' <summary>One answer to a chat command: the label and the value in bold, as MediaSay says them.</summary>
-    Private Sub CmdSend(ByVal Label As String, ByVal Value As String)
-        MediaSay(Label, Value)
-    End Sub
-
     ''' <summary>A switch as the answers name it.</summary>
     Private Shared Function OnOff(ByVal Value As Boolean) As String
         If Value Then Return "On"
@@ -62,60 +57,60 @@ Partial Public Class Form1
             Case "asc none"
                 Config.Save("Settings", "Ascii", "")
                 asc = Config.Read("Settings", "Ascii")
-                CmdSend("Front Ascii:", "Removed")
+                MediaSay("Front Ascii:", "Removed")
             Case "eac none"
                 Config.Save("Settings", "EAscii", "")
                 eac = Config.Read("Settings", "EAscii")
-                CmdSend("Back Ascii:", "Removed")
+                MediaSay("Back Ascii:", "Removed")
             Case "style?"
-                CmdSend("Style:", stylez)
+                MediaSay("Style:", stylez)
             Case "styles?"
-                CmdSend("Styles Saved:", Styles.Items.Count)
+                MediaSay("Styles Saved:", Styles.Items.Count)
             Case "rstyle"
                 If Styles.Items.Count = 0 Then
-                    CmdSend("Error:", "No Styles Saved")
+                    MediaSay("Error:", "No Styles Saved")
                 Else
                     ' Loads it as "ls" does with one match, even when its name is part of another's.
                     sty.Clear() : sty.Add(Styles.Items(Rennelin.RandomNumber(Styles.Items.Count - 1, True)))
                     CS2_ChatScan(sender, New Axfscan.__K_Scan_ChatScanEvent(e.screenName, trig & "s 1"))
                 End If
             Case "c1?"
-                CmdSend("Color 1:", c1)
+                MediaSay("Color 1:", c1)
             Case "c2?"
-                CmdSend("Color 2:", c2)
+                MediaSay("Color 2:", c2)
             Case "f1?"
-                CmdSend("Font 1:", f1)
+                MediaSay("Font 1:", f1)
             Case "f2"
-                CmdSend("Font 2:", f2)
+                MediaSay("Font 2:", f2)
             Case "cedit"
                 ChatsendEditorToolStripMenuItem_Click(Nothing, Nothing)
-                CmdSend("Viewing:", "Chatsend Editor")
+                MediaSay("Viewing:", "Chatsend Editor")
             Case "pcase", "lcase"
                 pcase1 = (Cmd = "pcase")
                 lcase1 = Not pcase1
                 Csends.Save("Settings", "Proper Case", pcase1)
                 Csends.Save("Settings", "Lower Case", lcase1)
-                CmdSend(If(pcase1, "Proper Case:", "Lower Case:"), "On")
+                MediaSay(If(pcase1, "Proper Case:", "Lower Case:"), "On")
             Case "elite on", "elite off"
                 elite = (Cmd = "elite on")
                 Csends.Save("Settings", "Elite", elite)
-                CmdSend("Elite:", OnOff(elite))
+                MediaSay("Elite:", OnOff(elite))
 #End Region
 
 #Region "Room Owner"
             Case "auto"
                 aban = Not aban
-                CmdSend("Auto Ban:", OnOff(aban))
+                MediaSay("Auto Ban:", OnOff(aban))
             Case "rgreet"
                 rgreet = Not rgreet
-                CmdSend("Room Greeter:", OnOff(rgreet))
+                MediaSay("Room Greeter:", OnOff(rgreet))
             Case "limit"
                 limit = Not limit
                 If limit Then CS4.ScanON()
-                CmdSend("Room Limiter:", OnOff(limit))
+                MediaSay("Room Limiter:", OnOff(limit))
             Case "ops?"
                 OpsImmunedToolStripMenuItem_Click(Nothing, Nothing)
-                CmdSend("Viewing:", "Operators")
+                MediaSay("Viewing:", "Operators")
             Case "stats?"
                 ' CS3 already answers an operator's own "stats?" in the user's room.
                 If e.what_Said = "stats?" AndAlso RoomCtl.RoomControl.RoomOwner() AndAlso ListView1.Items.Cast(Of ListViewItem).Any(Function(l) Ltrim(l.Text) = Ltrim(e.screenName)) Then Exit Sub
@@ -123,11 +118,11 @@ Partial Public Class Form1
             Case "cim"
                 ListView2.Items.Clear()
                 SaveLvw(Application.StartupPath & "\Immuned.lst", ListView2, "@")
-                CmdSend("Immuned List:", "Cleared")
+                MediaSay("Immuned List:", "Cleared")
             Case "cop"
                 ListView1.Items.Clear()
                 SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
-                CmdSend("Operators List:", "Cleared")
+                MediaSay("Operators List:", "Cleared")
 #End Region
 
 #Region "Computer Info"
@@ -139,7 +134,7 @@ Partial Public Class Form1
                 MediaSay(all.ToArray())
             Case Else
                 Dim line() As String = ComputerLine(Cmd)
-                If line IsNot Nothing Then CmdSend(line(0), line(1))
+                If line IsNot Nothing Then MediaSay(line(0), line(1))
 #End Region
 
         End Select

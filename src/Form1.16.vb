@@ -15,76 +15,76 @@ Partial Public Class Form1
 
 #Region "AOL"
             Case "msn?"
-                CmdSend("MSN:", Config.Read("Settings", "MSN", ""))
+                MediaSay("MSN:", Config.Read("Settings", "MSN", ""))
             Case "myspace?"
-                CmdSend("MySpace:", "www.myspace.com/" & Config.Read("Settings", "myspace", ""))
+                MediaSay("MySpace:", "www.myspace.com/" & Config.Read("Settings", "myspace", ""))
             Case "trig?"
-                CmdSend("Trigger:", trig)
+                MediaSay("Trigger:", trig)
             Case "trigger none"
                 Config.Save("Settings", "Trigger", "")
                 trig = Config.Read("Settings", "Trigger")
-                CmdSend("Trigger:", "Removed")
+                MediaSay("Trigger:", "Removed")
             Case "xidle"
                 IdleTmr.Enabled = False
-                If isend = True Then CmdSend("Idler:", "Stopped")
+                If isend = True Then MediaSay("Idler:", "Stopped")
             Case "vn"
                 Dim n As New Notes
                 LoadList(n.ListBox1, Application.StartupPath & "\notes.lst")
                 n.Show()
-                CmdSend("Viewing:", "Notes")
+                MediaSay("Viewing:", "Notes")
             Case "notes?"
                 LoadList(ListBox3, Application.StartupPath & "\notes.lst")
-                CmdSend("Notes Saved:", ListBox3.Items.Count)
+                MediaSay("Notes Saved:", ListBox3.Items.Count)
             Case "sedit"
                 ScreennamesToolStripMenuItem_Click(Nothing, Nothing)
-                CmdSend("Viewing:", "Screenname Editor")
+                MediaSay("Viewing:", "Screenname Editor")
             Case "ccoms on"
                 EnabledToolStripMenuItem3_Click(Nothing, Nothing)
             Case "ccoms off"
                 DisabledToolStripMenuItem3_Click(Nothing, Nothing)
             Case "censor on"
                 EnabledToolStripMenuItem5_Click(Nothing, Nothing)
-                CmdSend("Profanity Censor:", "On")
+                MediaSay("Profanity Censor:", "On")
             Case "censor off"
                 DisabledToolStripMenuItem5_Click(Nothing, Nothing)
-                CmdSend("Profanity Censor:", "Off")
+                MediaSay("Profanity Censor:", "Off")
             Case "signoff"
-                CmdSend("Signing Off:", e.screenName)
+                MediaSay("Signing Off:", e.screenName)
                 Rennelin.SignOff()
             Case "cc"
                 Rennelin.ClearChat()
             Case "nmail"
                 Rennelin.OpenMail("new")
-                CmdSend("Viewing:", "New Mail")
+                MediaSay("Viewing:", "New Mail")
             Case "smail"
                 Rennelin.OpenMail("sent")
-                CmdSend("Viewing:", "Sent Mail")
+                MediaSay("Viewing:", "Sent Mail")
             Case "omail"
                 Rennelin.OpenMail("old")
-                CmdSend("Viewing:", "Old Mail")
+                MediaSay("Viewing:", "Old Mail")
             Case "hw"
                 Rennelin.WelcomeScreen(False)
-                CmdSend("Welcome Screen:", "Hidden")
+                MediaSay("Welcome Screen:", "Hidden")
             Case "sw"
                 Rennelin.WelcomeScreen(True)
-                CmdSend("Welcome Screen:", "Shown")
+                MediaSay("Welcome Screen:", "Shown")
             Case "ot"
                 Dim t As TimeSpan = Now - Rennelin.SignOnTime()
-                CmdSend("Online Time:", Dhm(t.Days, t.Hours, t.Minutes))
+                MediaSay("Online Time:", Dhm(t.Days, t.Hours, t.Minutes))
             Case "aol?"
-                CmdSend("AOL Version:", Rennelin.AolVersion())
+                MediaSay("AOL Version:", Rennelin.AolVersion())
 #End Region
 
 #Region "General"
             Case "time?"
-                CmdSend("Time:", Now.ToLongTimeString)
+                MediaSay("Time:", Now.ToLongTimeString)
             Case "date?"
-                CmdSend("Date:", Now.ToLongDateString)
+                MediaSay("Date:", Now.ToLongDateString)
             Case "tz?"
-                CmdSend("Time Zone:", TimeZone.CurrentTimeZone.StandardName)
+                MediaSay("Time Zone:", TimeZone.CurrentTimeZone.StandardName)
             Case "coms"
                 Mnucmds_Click(Nothing, Nothing)
-                CmdSend("Viewing:", "Commands")
+                MediaSay("Viewing:", "Commands")
             Case "coms?"
                 Dim count As Integer
                 Using f As New Form6
@@ -92,28 +92,28 @@ Partial Public Class Form1
                         If Not c.Contains("(") Then count += 1
                     Next
                 End Using
-                CmdSend("Commands:", count)
+                MediaSay("Commands:", count)
             Case "hide"
                 HideToolStripMenuItem_Click(Nothing, Nothing)
-                CmdSend("Audio Blast 2:", "Hidden")
+                MediaSay("Audio Blast 2:", "Hidden")
             Case "show"
                 ShowToolStripMenuItem_Click(Nothing, Nothing)
-                CmdSend("Audio Blast 2:", "Shown")
+                MediaSay("Audio Blast 2:", "Shown")
             Case "silent"
                 If wesend Then EnabledToolStripMenuItem_Click(Nothing, Nothing) Else DisabledToolStripMenuItem_Click(Nothing, Nothing)
-                CmdSend("Silent:", OnOff(Not wesend))
+                MediaSay("Silent:", OnOff(Not wesend))
             Case "isil"
                 isend = Not isend
-                CmdSend("Idler Silent:", OnOff(Not isend))
+                MediaSay("Idler Silent:", OnOff(Not isend))
             Case "apps"
                 ApplicationsManagerToolStripMenuItem_Click(Nothing, Nothing)
-                CmdSend("Viewing:", "Applications Manager")
+                MediaSay("Viewing:", "Applications Manager")
             Case "dirs"
                 FolderManagerToolStripMenuItem_Click(Nothing, Nothing)
-                CmdSend("Viewing:", "Folder Manager")
+                MediaSay("Viewing:", "Folder Manager")
             Case "console"
                 CommandConsoleToolStripMenuItem_Click_1(Nothing, Nothing)
-                CmdSend("Viewing:", "Command Console")
+                MediaSay("Viewing:", "Command Console")
             Case "prefs"
                 LoadPrefs()
             Case "update?"
@@ -125,15 +125,15 @@ Partial Public Class Form1
             Case "gas"
                 DefaultGasPrices(Config.Read("Settings", "WeatherGas", ""))
             Case "user?"
-                CmdSend("User:", Config.Read("Settings", "user", ""))
+                MediaSay("User:", Config.Read("Settings", "user", ""))
             Case "rt?"
-                CmdSend("Run Time:", Weekz1 & " Weeks, " & Dhm(Dayz1, Hourz1, Minz1))
+                MediaSay("Run Time:", Weekz1 & " Weeks, " & Dhm(Dayz1, Hourz1, Minz1))
             Case "btips on"
                 EnabledToolStripMenuItem4_Click(Nothing, Nothing)
-                CmdSend("Balloon Tips:", "On")
+                MediaSay("Balloon Tips:", "On")
             Case "btips off"
                 DisabledToolStripMenuItem4_Click(Nothing, Nothing)
-                CmdSend("Balloon Tips:", "Off")
+                MediaSay("Balloon Tips:", "Off")
 #End Region
 
         End Select
@@ -162,7 +162,7 @@ Partial Public Class Form1
             If Ltrim(lvi.Text).ToLower = Ltrim(entered).ToLower Then Exit Sub
         Next
         Dim eje As String = EjectUser(entered)
-        If eje <> "" Then CmdSend("Room Limit Reached, Ejected:", eje)
+        If eje <> "" Then MediaSay("Room Limit Reached, Ejected:", eje)
     End Sub
 
 #End Region
