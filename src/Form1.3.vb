@@ -90,7 +90,7 @@ Partial Public Class Form1
 #End Region
 
 #Region "Timers"
-    ''' <summary>Each second while a track plays: the position and length that the templates read.</summary>
+    ''' <summary>Each second while a track plays: keeps pos1 and len1 at the playing track's position and length.</summary>
     Private Sub postmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles postmr.Tick
         pos1 = ConvertTime(mp.Ctlcontrols.currentPosition)
         len1 = ConvertTime(mp.currentMedia.duration)

@@ -170,9 +170,9 @@ Partial Public Class Form1
     Private Sub rpt()
         Try
             With PL
-                ' On the last entry the index wraps to 0.
+                ' The last entry stays selected as it is.
                 If .SelectedIndex = .Items.Count - 1 Then
-                    .SelectedIndex = 0
+                    .SelectedIndex = .Items.Count - 1
                 Else
                     ' The increment and decrement leave the index where it was.
                     .SelectedIndex += 1

@@ -1096,7 +1096,7 @@ Partial Public Class Form1
             Config.Save("settings", "style", stylez)
             Styles.Items.Add(e.what_Said)
             KillDupes(Styles)
-            SaveList(Application.StartupPath & "\styles.lst", Styles)
+            SaveList(Application.StartupPath & "\Styles.lst", Styles)
             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Style Saved:") & " " & BoldIt("" & e.what_Said & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
 
 #End Region

@@ -3,7 +3,7 @@
 ''' immuned (name and "immune", Immuned.lst), ban words (BanWords.lst) and the user's screen names
 ''' (Screennames.lst). Add puts TextBox1 (with the level in TextBox2 for an operator) on the tab
 ''' shown, Remove takes off the selected entry, and the tab's file is written at once in the
-''' format Form1 loads it from.
+''' format Form1 loads it from, and loaded into the running Form1's list.
 ''' </summary>
 Public Class Form7
     ''' <summary>
@@ -16,11 +16,21 @@ Public Class Form7
     End Sub
 
     Private Sub SaveTab()
+        Dim f As Form1 = Form1.GlobalForm
         Select Case TabControl1.SelectedIndex
-            Case 0 : SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
-            Case 1 : SaveLvw(Application.StartupPath & "\Immuned.lst", ListView2, "@")
-            Case 2 : SaveList(Application.StartupPath & "\BanWords.lst", ListBox1)
-            Case 3 : SaveList(Application.StartupPath & "\Screennames.lst", ListBox2)
+            Case 0
+                SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
+                LoadLvw(f.ListView1, Application.StartupPath & "\Ops.lst", "@")
+            Case 1
+                SaveLvw(Application.StartupPath & "\Immuned.lst", ListView2, "@")
+                LoadLvw(f.ListView2, Application.StartupPath & "\Immuned.lst", "@")
+            Case 2
+                SaveList(Application.StartupPath & "\BanWords.lst", ListBox1)
+                LoadList(f.BanWords, Application.StartupPath & "\BanWords.lst")
+            Case 3
+                SaveList(Application.StartupPath & "\Screennames.lst", ListBox2)
+                LoadList(f.ListBox1, Application.StartupPath & "\Screennames.lst")
+                LoadAryLst(Form1.sns, Application.StartupPath & "\Screennames.lst")
         End Select
     End Sub
 

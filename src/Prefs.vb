@@ -2,7 +2,7 @@
 ''' The preferences, filled by Form1 (LoadPrefs and the Preferences menu): the user's screen names,
 ''' balloon tips on (CheckBox2) or off (CheckBox3), the update check at load (CheckBox4), the
 ''' MySpace address, the MSN login and the default zip code for weather and gas. Save writes them
-''' to Config.ini's [Settings] and Screennames.lst, where Form1 reads them.
+''' to Config.ini's [Settings] and Screennames.lst, and hands them to the running Form1.
 ''' </summary>
 Public Class Prefs
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
@@ -32,6 +32,8 @@ Public Class Prefs
             .Save("Settings", "WeatherGas", TextBox1.Text)
         End With
         SaveList(Application.StartupPath & "\Screennames.lst", ListBox1)
+        LoadList(Form1.GlobalForm.ListBox1, Application.StartupPath & "\Screennames.lst")
+        LoadAryLst(Form1.sns, Application.StartupPath & "\Screennames.lst")
         Form1.Balloon = CheckBox2.Checked
         Form1.CheckForLoadUpdate = CheckBox4.Checked
         Close()

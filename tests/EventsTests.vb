@@ -123,6 +123,11 @@ Public Class EventsTests
             Click(F.btnPlay)
             Chat.WaitFor("Playing: ")
             Assert.Contains("First Song</b>", Chat.WaitFor("Next: ", 6))
+            ' Repeat on the playlist's last entry replays that entry.
+            Chat.Ask("rep", "Play Mode:")
+            F.PL.SelectedIndex = F.PL.Items.Count - 1
+            Click(F.btnPlay)
+            Assert.Contains("<b>" & F.PL.SelectedItem & "</b>", Chat.WaitFor("Repeat: ", 6))
         Finally
             F.NoneToolStripMenuItem.PerformClick()
             F.Stp()

@@ -56,17 +56,26 @@ Public Class FormsTests
         Assert.Equal(3, ed.TabControl1.SelectedIndex)
         Assert.Equal(Runner.User, ed.ListBox2.Items(0))
         ed.TabControl1.SelectedIndex = 0
-        ed.TextBox1.Text = "Bob Smith"
-        ed.TextBox2.Text = "2"
+        ed.TextBox1.Text = "OpGuy"
+        ed.TextBox2.Text = "1"
         Raise(ed.CustomGDIBtn1, "OnClick", EventArgs.Empty)
-        Assert.Equal({"Bob Smith@2"}, Lst("Ops.lst"))
+        Assert.Equal({"OpGuy@1"}, Lst("Ops.lst"))
         ed.Close()
+        ' The running program knows the new operator at once, and a chat command keeps him.
+        Chat.Say("op?", "OpGuy")
+        Assert.Contains("<b>Opguy</b>", Chat.WaitFor("You Are A Level"))
+        Chat.Say("op bob, 2", "OpGuy")
+        Chat.WaitFor("Operator Added:")
+        Assert.Equal({"OpGuy@1", "Bob Smith@2"}, Lst("Ops.lst"))
         F.OpsImmunedToolStripMenuItem.PerformClick()
         ed = Shown(Of Form7)()
-        Assert.Equal("2", ed.ListView1.Items(0).SubItems(1).Text)
-        ed.ListView1.Items(0).Selected = True
-        Raise(ed.CustomGDIBtn2, "OnClick", EventArgs.Empty)
+        Assert.Equal("2", ed.ListView1.Items(1).SubItems(1).Text)
+        For i As Integer = 1 To 2
+            ed.ListView1.Items(0).Selected = True
+            Raise(ed.CustomGDIBtn2, "OnClick", EventArgs.Empty)
+        Next
         Assert.Empty(Lst("Ops.lst"))
+        Assert.Empty(F.ListView1.Items)
         ed.Close()
     End Sub
 
@@ -99,14 +108,23 @@ Public Class FormsTests
             p.CheckBox2.Checked = True
             Assert.False(p.CheckBox3.Checked)
             p.TextBox1.Text = "90210"
+            p.TextBox2.Text = "Other Me"
+            Raise(p.CustomGDIBtn2, "OnClick", EventArgs.Empty)
             Raise(p.CustomGDIBtn1, "OnClick", EventArgs.Empty)
             Assert.True(p.IsDisposed)
             Assert.Equal({"True", "90210"}, {Form1.Config.Read("Settings", "Balloon Tip"), Form1.Config.Read("Settings", "WeatherGas")})
             Assert.True(Form1.Balloon)
-            Assert.Equal({Runner.User}, Lst("Screennames.lst"))
+            Assert.Equal({Runner.User, "Other Me"}, Lst("Screennames.lst"))
+            ' The new screen name is the user's at once.
+            Chat.Say("vol?", "Other Me")
+            Chat.WaitFor("Volume:")
             F.SilentToolStripMenuItem1.PerformClick()
             p = Shown(Of Prefs)()
             Assert.Equal("90210", p.TextBox1.Text)
+            p.ListBox1.SelectedIndex = 1
+            Raise(p.CustomGDIBtn3, "OnClick", EventArgs.Empty)
+            Raise(p.CustomGDIBtn1, "OnClick", EventArgs.Empty)
+            Assert.Equal({Runner.User}, Form1.sns.Cast(Of String)())
         Finally
             p.Close()
             Form1.Balloon = False

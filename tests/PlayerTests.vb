@@ -60,12 +60,17 @@ Public Class PlayerTests
     <Fact()> _
     Public Sub ASavedStyleLoadsWithItsColours()
         Try
-            Chat.Ask("c1 123456", "Color 1:")
-            Chat.Ask("c2 654321", "Color 2:")
+            ' A new setup saves its first style without setting any colour.
             Chat.Ask("ss mine", "Style Saved:")
-            Chat.Ask("c1 000000", "Color 1:")
+            Chat.Ask("c1 123456", "Color 1:")
+            ' As after a restart: the list comes back from Styles.lst, as Form1_Load reads it.
+            F.Styles.Items.Clear()
+            Rennelin.LoadList(F.Styles, Path.Combine(Runner.Folder, "Styles.lst"))
             Assert.Contains("<b>mine</b>", Chat.Ask("ls mine", "Style Loaded:"))
-            Assert.Equal({"123456", "654321"}, {Form1.c1, Form1.c2})
+            Dim line As String = Chat.Ask("c2?", "Color 2:")
+            Assert.Contains("<font face=""Arial""><font color=#808080>.o0", line)
+            Assert.Contains("<font color=#000080>", line)
+            Assert.EndsWith("0o.", line)
         Finally
             Form1.Config.Save("Settings", "style", "Default")
             F.Style = New INI(Path.Combine(Runner.Folder, "Default.ini"))
