@@ -76,7 +76,22 @@ Public Class FormsTests
         Next
         Assert.Empty(Lst("Ops.lst"))
         Assert.Empty(F.ListView1.Items)
-        ed.Close()
+        ' A ban word added in the window ejects its sayer while auto ban is on.
+        ed.TabControl1.SelectedIndex = 2
+        ed.TextBox1.Text = "zonk"
+        Raise(ed.CustomGDIBtn1, "OnClick", EventArgs.Empty)
+        Dim room As String = File.ReadAllText(Path.Combine(Runner.Folder, "aol", "room.txt"))
+        Try
+            Chat.Ask("auto", "Auto Ban:")
+            Chat.Say("zonk", "Ann")
+            Assert.Contains("<b>Ann</b>", Chat.WaitFor("Ejected:"))
+        Finally
+            Chat.Ask("auto", "Auto Ban:")
+            File.WriteAllText(Path.Combine(Runner.Folder, "aol", "room.txt"), room)
+            ed.ListBox1.SelectedItem = "zonk"
+            Raise(ed.CustomGDIBtn2, "OnClick", EventArgs.Empty)
+            ed.Close()
+        End Try
     End Sub
 
     <Fact()> _
