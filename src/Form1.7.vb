@@ -170,9 +170,8 @@ Partial Public Class Form1
     Private Sub rpt()
         Try
             With PL
-                ' The last entry stays selected as it is.
                 If .SelectedIndex = .Items.Count - 1 Then
-                    .SelectedIndex = .Items.Count - 1
+                    ' The last entry stays selected as it is.
                 Else
                     ' The increment and decrement leave the index where it was.
                     .SelectedIndex += 1
