@@ -686,6 +686,7 @@ Public Class CustomGDIBtn
 				End If
 
 			End With
+			g.Dispose()
 		Catch 'any error, don't care?
 
 
@@ -807,6 +808,7 @@ Public Class CustomGDIBtn
 				End If
 
 			End With
+			g.Dispose()
 		Catch 'any error, don't care?
 
 

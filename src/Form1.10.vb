@@ -50,7 +50,7 @@ Partial Public Class Form1
                             End If
                         Next
                         For Each opprot As String In sns
-                            If InStr(Ltrim(opprot.ToLower), e.what_Said) Then
+                            If InStr(Ltrim(opprot.ToLower), e.what_Said.ToLower) Then
                                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Override Protection") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                                 Exit Sub
                             End If
@@ -95,7 +95,7 @@ Partial Public Class Form1
                                 End If
                             Next
                             For Each opprot As String In sns
-                                If InStr(Ltrim(opprot.ToLower), e.what_Said) Then
+                                If InStr(Ltrim(opprot.ToLower), e.what_Said.ToLower) Then
                                     Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Override Protection") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                                     Exit Sub
                                 End If
@@ -145,7 +145,7 @@ Partial Public Class Form1
                         If e.screenName.ToLower = lvi.Text.ToLower Then
                             Dim who As String = lvi.SubItems(1).Text
                             If who = "1" Then
-                                Dim ex1() As String = Split(e.what_Said, ", ")
+                                Dim ex1() As String = Split(e.what_Said.ToLower, ", ")
                                 Dim rms As New ArrayList
                                 Dim rma() As String = Split(AddRoom(False), ",")
                                 For i = 0 To rma.GetUpperBound(0) - 1
@@ -182,7 +182,7 @@ Partial Public Class Form1
                     If e.screenName.ToLower = lvi.Text.ToLower Then
                         Dim who As String = lvi.SubItems(1).Text
                         If who = "1" Then
-                            Dim ex1() As String = Split(e.what_Said, ", ")
+                            Dim ex1() As String = Split(e.what_Said.ToLower, ", ")
                             Dim rms As New ArrayList
                             Dim rma() As String = Split(AddRoom(False), ",")
                             For i = 0 To rma.GetUpperBound(0) - 1
@@ -190,7 +190,7 @@ Partial Public Class Form1
                             Next
                             For Each il As ListViewItem In ListView1.Items
                                 If InStr(Replace(il.Text.ToLower, " ", ""), Replace(ex1(0), " ", "")) Then
-                                    ListView1.Items.Add(il)
+                                    Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Operator Already Exists:") & " " & BoldIt("" & il.Text & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                                     SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
                                     Exit Sub
                                 End If

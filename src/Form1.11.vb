@@ -28,17 +28,15 @@ Partial Public Class Form1
         Next
         For Each item As String In ul
             Dim blah As New ArrayList()
-            ' Only the room entry is lowercased, so a match needs user to be passed in lowercase
-            ' already.
-            If InStr(Rennelin.Ltrim(item.ToLower), user) Then
+            ' The room entry and user are both lowercased, so the match ignores case.
+            If InStr(Rennelin.Ltrim(item.ToLower), user.ToLower) Then
                 blah.Add(item)
                 ' blah is rebuilt for every entry, so blah(0) is always the entry that just
-                ' matched. A list of exactly one entry does nothing here and the loop moves on.
+                ' matched.
                 Select Case ul.Count
                     Case 0
                         Rennelin.Chatsend("error: user not found")
                         Exit Sub
-                    Case 1
                     Case Else
                         Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Opening Blank Email For:") & " " & Rennelin.BoldIt("" & blah(0) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                         Rennelin.WriteMail(blah(0))
@@ -117,13 +115,12 @@ Err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         Next
         For Each item As String In ul
             Dim blah As New ArrayList()
-            If InStr(Rennelin.Ltrim(item.ToLower), user) Then
+            If InStr(Rennelin.Ltrim(item.ToLower), user.ToLower) Then
                 blah.Add(item)
                 Select Case ul.Count
                     Case 0
                         Rennelin.Chatsend("error: user not found")
                         Exit Sub
-                    Case 1
                     Case Else
                         Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Viewing Profile For:") & " " & Rennelin.BoldIt("" & blah(0) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                         Rennelin.AolUrl("http://memberdirectory.aol.com/aolus/profile?urlman=sn%3D" & blah(0))
@@ -138,6 +135,7 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         Dim r As WebRequest = WebRequest.Create("http://www.google.com")
         Dim s As StreamReader = New StreamReader(r.GetResponse.GetResponseStream)
         TextBox1.Text = s.ReadToEnd()
+        s.Close()
     End Sub
     ''' <summary>
     ''' On Error Resume Next skips any statement that fails. If a marker is missing, the later
@@ -148,6 +146,7 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         Dim r As WebRequest = WebRequest.Create("http://www.weather.com/weather/local/" & zipcode & "?lswe=" & zipcode & "&lwsa=WeatherLocalUndeclared""")
         Dim s As StreamReader = New StreamReader(r.GetResponse.GetResponseStream)
         TextBox1.Text = s.ReadToEnd()
+        s.Close()
         ' Each pair of splits takes the text after the first marker and up to the next end marker.
         ' For example, "<B CLASS=obsTempTextA>72&deg;" gives "72".
         Dim blah() As String = Split(TextBox1.Text, "<B CLASS=obsTempTextA>")
@@ -175,6 +174,7 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         Dim r As WebRequest = WebRequest.Create("http://www.weather.com/weather/local/" & zipcode & "?lswe=" & zipcode & "&lwsa=WeatherLocalUndeclared""")
         Dim s As StreamReader = New StreamReader(r.GetResponse.GetResponseStream)
         TextBox1.Text = s.ReadToEnd()
+        s.Close()
         Dim blah() As String = Split(TextBox1.Text, "<B CLASS=obsTempTextA>")
         Dim blah2() As String = Split(blah(1), "&")
         Dim blah3() As String = Split(TextBox1.Text, "Right Now for</B><BR>")
@@ -197,6 +197,7 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         Dim r As WebRequest = WebRequest.Create("http://autos.msn.com/everyday/GasStations.aspx?m=1&l=1&zip=" & zipcode & "")
         Dim s As StreamReader = New StreamReader(r.GetResponse.GetResponseStream)
         TextBox2.Text = s.ReadToEnd()
+        s.Close()
         ' point(1) holds the station name and point(2) the price, so the page needs at least two
         ' of these spans.
         Dim point() As String = Split(TextBox2.Text, "text-subheadBold"">")
@@ -225,6 +226,7 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         Dim r As WebRequest = WebRequest.Create("http://autos.msn.com/everyday/GasStations.aspx?m=1&l=1&zip=" & zipcode & "")
         Dim s As StreamReader = New StreamReader(r.GetResponse.GetResponseStream)
         TextBox2.Text = s.ReadToEnd()
+        s.Close()
         Dim point() As String = Split(TextBox2.Text, "text-subheadBold"">")
         Dim stationname() As String = Split(point(1), "</span>")
         Dim point2() As String = Split(TextBox2.Text, "text-captionPlain"">")

@@ -25,6 +25,7 @@ Partial Public Class Form1
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
 
         TextBox3.Text = sr.ReadToEnd()
+        sr.Close()
 
         Dim TD() As String
         Dim DNm As String
@@ -71,6 +72,7 @@ err1:
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
 
         TextBox3.Text = sr.ReadToEnd()
+        sr.Close()
 
         Dim TD() As String
         Dim DNm() As String
@@ -112,6 +114,7 @@ err1:
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
 
         TextBox4.Text = sr.ReadToEnd()
+        sr.Close()
 
         Dim TD() As String
         Dim Originz As String
@@ -149,7 +152,7 @@ err1:
         Sex = Replace(Sex, "<img src=""images/male.gif""><img src=""images/female.gif"">", "Both")
         Sex = Replace(Sex, "<img src=""images/male.gif"">", "Male")
         Sex = Replace(Sex, "<img src=""images/female.gif"">", "Female")
-        Sex = Replace(Sex, "", "N/A")
+        If Sex.Trim() = "" Then Sex = "N/A"
         ' Page cells carry tab and line-feed indentation, which would otherwise end up in the chat
         ' line.
         Sex = Replace(Sex, Chr(9), "")
@@ -163,7 +166,7 @@ err1:
 
         Meaning = Only(0)
 
-        Meaning = Replace(Meaning, "", "N/A")
+        If Meaning.Trim() = "" Then Meaning = "N/A"
         Meaning = Replace(Meaning, Chr(9), "")
         Meaning = Replace(Meaning, Chr(10), "")
 
@@ -190,6 +193,7 @@ err1:
         Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://namestatistics.com/search.php?name=" & Uri.EscapeDataString(Name) & "")
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
         TextBox4.Text = sr.ReadToEnd()
+        sr.Close()
 
         Dim name1 As String
         name1 = LCase(TextBox4.Text)
@@ -342,6 +346,7 @@ err1:
         Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://updates.example")
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
         TextBox5.Text = sr.ReadToEnd()
+        sr.Close()
         ' The response is expected to be just the version wrapped in currentversion tags. Only the
         ' tags are stripped, so any other text in the response stays part of the version.
         Dim version As String = Replace(TextBox5.Text, "<currentversion>", "")
@@ -369,6 +374,7 @@ err1:
         Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://updates.example")
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
         TextBox5.Text = sr.ReadToEnd()
+        sr.Close()
         Dim version As String = Replace(TextBox5.Text, "<currentversion>", "")
         version = Replace(version, "</currentversion>", "")
         If Ver = version Then
@@ -393,6 +399,7 @@ err1:
         Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://updates.example")
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
         TextBox5.Text = sr.ReadToEnd()
+        sr.Close()
         Dim version As String = Replace(TextBox5.Text, "<currentversion>", "")
         version = Replace(version, "</currentversion>", "")
         If Ver = version Then
@@ -416,8 +423,9 @@ err1:
 
 #Region "Exit"
     Sub ExitApp()
-        ' uload1 is a string, and + with an Integer adds the two numbers, so "4" becomes "5".
-        uload1 = CStr(uload1 + 1)
+        ' uload1 is a string, and Val reads an empty one (no unload saved yet) as 0, so "4"
+        ' becomes "5" and "" becomes "1".
+        uload1 = CStr(Val(uload1) + 1)
         Config.Save("Settings", "UnLoads", uload1)
         Timez.Save("Run Times", "Weeks", CStr(Weekz1))
         Timez.Save("Run Times", "Days", CStr(Dayz1))

@@ -8,13 +8,13 @@ Partial Public Class Form1
     Private Sub AddFavoriteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddFavoriteToolStripMenuItem.Click
         Dim a As String, w
         ' Dirs and PL are parallel lists: the row picked in PL gives the full path at the same
-        ' index in Dirs. With nothing selected the index is -1 and this lookup throws.
+        ' index in Dirs. With nothing selected (-1) there is nothing to add.
+        If PL.SelectedIndex < 0 Then Exit Sub
         a = Dirs.Items(PL.SelectedIndex)
         Song = Path.GetFileNameWithoutExtension(a)
         For Each w In LstFav.Items
-            ' A match is any existing favourite that appears inside the new name, so a favourite
-            ' "Song" also blocks "Song Remix".
-            If InStr(Song, w) Then
+            ' Only a favourite of the same name blocks the new one, so "Song Remix" can join "Song".
+            If Song = w Then
                 MsgBox("Error:   Favorite Already Added")
                 Exit Sub
             End If
@@ -75,7 +75,7 @@ Partial Public Class Form1
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         ' Counters and run times are saved before the chat message and Application.Exit, so they
         ' are stored even if sending fails.
-        uload1 = uload1 + 1
+        uload1 = Val(uload1) + 1
         Config.Save("Settings", "UnLoads", uload1)
         Timez.Save("Run Times", "Weeks", Weekz1)
         Timez.Save("Run Times", "Days", Dayz1)
@@ -193,11 +193,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CnslPrgs_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CnslPrgs.Tick
-        ' Maximum must be set before Value; a Value above Maximum throws
-        ' ArgumentOutOfRangeException. Duration and position are seconds as Double, and CInt
-        ' rounds to even, so 215.5 becomes 216.
+        ' With no media loaded there is nothing to show. Maximum is set before Value, and Value is
+        ' kept at or below it, since a Value above Maximum throws ArgumentOutOfRangeException.
+        ' Duration and position are seconds as Double, and CInt rounds to even, so 215.5 becomes 216.
+        If mp.currentMedia Is Nothing Then Exit Sub
         Console1.ProgressBar1.Maximum = CInt(mp.currentMedia.duration)
-        Console1.ProgressBar1.Value = CInt(mp.Ctlcontrols.currentPosition)
+        Console1.ProgressBar1.Value = Math.Min(CInt(mp.Ctlcontrols.currentPosition), Console1.ProgressBar1.Maximum)
     End Sub
 
     ''' <summary>The command console's screen-name list, from sns.</summary>

@@ -205,12 +205,12 @@ Partial Public Class Form1
         ec = Style.Read("Chatsends", "EAscii Color", "")
         eac = Style.Read("Chatsends", "EAscii", "")
         '-------------LOADING RUNNING TIMES-------------
-        Weekz1 = CInt(Timez.Read("Run Times", "Weeks", ""))
-        Dayz1 = CInt(Timez.Read("Run Times", "Days", ""))
-        Hourz1 = CInt(Timez.Read("Run Times", "Hours", ""))
-        Minz1 = CInt(Timez.Read("Run Times", "Minutes", ""))
+        Weekz1 = CInt(Val(Timez.Read("Run Times", "Weeks", "")))
+        Dayz1 = CInt(Val(Timez.Read("Run Times", "Days", "")))
+        Hourz1 = CInt(Val(Timez.Read("Run Times", "Hours", "")))
+        Minz1 = CInt(Val(Timez.Read("Run Times", "Minutes", "")))
         sty.Clear()
-        load1 = load1 + 1
+        load1 = Val(load1) + 1
         Config.Save("Settings", "Loads", load1)
         wesend = True
         CWrite = True
@@ -316,14 +316,16 @@ Partial Public Class Form1
             mp.URL = sng1
             mp.Ctlcontrols.play()
             ' DoEvents keeps the window responsive while waiting. The loop waits until playback
-            ' passes one second or the player reports an error, so other UI events can run during
-            ' the wait.
+            ' passes one second, the player reports an error, or playback stops, pauses or ends
+            ' first, so other UI events can run during the wait.
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0
+            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
             If mp.Error.errorCount <> 0 Then
                 Chatsend("" & Color1("Unplayable Media:") & " " & BoldIt("" & Song & "") & "")
                 mp.Error.clearErrorQueue()
+                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
+                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
                 ' Modes 0, 2 and 4 go to random, 1 to Nxt, 5 to rndfav and 3 to Bck. Any other
                 ' mode falls through and continues with the failed track.
                 If pmode = 0 Or pmode = 2 Or pmode = 4 Then
@@ -340,7 +342,8 @@ Partial Public Class Form1
                     Exit Sub
                 End If
             End If
-            Dim a As String = Dirs.Items.Item(PL.SelectedIndex)
+            Unplayables.Clear()
+            Dim a As String = sng1
             ID3 = New ID3v11Tag(a)
             id3artist.Text = ID3.Artist
             id3title.Text = ID3.Title

@@ -33,15 +33,17 @@ Partial Public Class Form1
             Dim mass() As String = Split(Song, " - ")
             mp.URL = p
             mp.Ctlcontrols.play()
-            ' Waits until playback is past one second or the player has queued an error. DoEvents
-            ' keeps the form pumping messages meanwhile, so timers and clicks still run during the
-            ' wait.
+            ' Waits until playback is past one second, the player has queued an error, or playback
+            ' has stopped, paused or ended first. DoEvents keeps the form pumping messages
+            ' meanwhile, so timers and clicks still run during the wait.
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0
+            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
             If mp.Error.errorCount <> 0 Then
                 Chatsend("" + Color1("Unplayable Media:") + " " + BoldIt("" + Song + "") + "")
                 mp.Error.clearErrorQueue()
+                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
+                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
                 ' Each pmode starts its own retry. 0, 2 and 4 pick at random, 1 takes the next
                 ' track, 5 calls rndfav and 3 calls Bck. Any other pmode value falls through and
                 ' goes on to show tags and post the chat message for the failed track.
@@ -59,6 +61,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
             End If
+            Unplayables.Clear()
             'display ID3 tags
             ID3 = New ID3v11Tag(p)
             id3artist.Text = ID3.Artist
@@ -78,7 +81,7 @@ Partial Public Class Form1
             PlayTimes.Save("play times", "" + Song + "", ptimes)
             ' The all-tracks total is read, bumped and saved on every successful start, including
             ' when this runs as a retry.
-            TPlayed = Timez.Read("Total", "Total", "")
+            TPlayed = Val(Timez.Read("Total", "Total", ""))
             TPlayed += 1
             Timez.Save("Total", "Total", TPlayed)
             ' The section name keeps its leading space, and the key "random" picks this mode's
@@ -186,10 +189,12 @@ Partial Public Class Form1
             mp.Ctlcontrols.play()
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0
+            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
             If mp.Error.errorCount <> 0 Then
                 Chatsend("" + Color1("Unplayable Media:") + " " + BoldIt("" + Song + "") + "")
                 mp.Error.clearErrorQueue()
+                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
+                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
                 If pmode = 0 Or pmode = 2 Or pmode = 4 Then
                     random()
                     Exit Sub
@@ -204,6 +209,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
             End If
+            Unplayables.Clear()
             'display ID3 tags
             ID3 = New ID3v11Tag(p)
             id3artist.Text = ID3.Artist
@@ -217,7 +223,7 @@ Partial Public Class Form1
             ptimes = PlayTimes.Read("Play Times", "" + Song + "", "")
             ptimes = Val(ptimes) + 1
             PlayTimes.Save("play times", "" + Song + "", ptimes)
-            TPlayed = Timez.Read("Total", "Total", "")
+            TPlayed = Val(Timez.Read("Total", "Total", ""))
             TPlayed += 1
             Timez.Save("Total", "Total", TPlayed)
             ' The section name keeps its leading space, and the key "next" picks this mode's

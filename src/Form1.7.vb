@@ -34,15 +34,18 @@ Partial Public Class Form1
             mp.URL = bname
             mp.Ctlcontrols.play()
             ' DoEvents keeps the form and player processing messages while waiting for playback to
-            ' pass one second or for the player to report an error.
+            ' pass one second, for the player to report an error, or for playback to stop, pause or
+            ' end first.
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0
+            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
             ' On a failed file the play mode picks the next step. Each branch exits so the tag and
             ' count code below doesn't run for the failed file.
             If mp.Error.errorCount <> 0 Then
                 Rennelin.Chatsend(String.Concat("", Rennelin.Color1("Unplayable Media:"), " ", Rennelin.BoldIt(String.Concat("", Song, "")), ""))
                 mp.Error.clearErrorQueue()
+                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
+                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
                 If pmode = 0 Or pmode = 2 Or pmode = 4 Then
                     random()
                     Exit Sub
@@ -57,6 +60,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
             End If
+            Unplayables.Clear()
 
             ID3 = New ID3v11Tag(bname)
             Me.id3artist.Text = ID3.Artist
@@ -72,7 +76,7 @@ Partial Public Class Form1
             ' The stored count is a string; Val reads a missing entry (a first play) as 0.
             ptimes = Val(ptimes) + 1
             PlayTimes.Save("play times", String.Concat("", Song, ""), ptimes)
-            TPlayed = Timez.Read("Total", "Total", "")
+            TPlayed = Val(Timez.Read("Total", "Total", ""))
             TPlayed = TPlayed + 1
             Timez.Save("Total", "Total", TPlayed)
             ' Settings
@@ -189,12 +193,14 @@ Partial Public Class Form1
             mp.Ctlcontrols.play()
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0
+            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
             ' As in Bck, a failed file hands off by play mode. Mode 3 steps back rather than
             ' retrying the same file.
             If mp.Error.errorCount <> 0 Then
                 Rennelin.Chatsend(String.Concat("", Rennelin.Color1("Unplayable Media:"), " ", Rennelin.BoldIt(String.Concat("", Song, "")), ""))
                 mp.Error.clearErrorQueue()
+                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
+                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
                 If pmode = 0 Or pmode = 2 Or pmode = 4 Then
                     random()
                     Exit Sub
@@ -209,6 +215,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
             End If
+            Unplayables.Clear()
 
             ID3 = New ID3v11Tag(rname)
             Me.id3artist.Text = ID3.Artist
@@ -223,7 +230,7 @@ Partial Public Class Form1
             ptimes = PlayTimes.Read("Play Times", String.Concat("", Song, ""), "")
             ptimes = Val(ptimes) + 1
             PlayTimes.Save("play times", String.Concat("", Song, ""), ptimes)
-            TPlayed = Timez.Read("Total", "Total", "")
+            TPlayed = Val(Timez.Read("Total", "Total", ""))
             TPlayed = TPlayed + 1
             Timez.Save("Total", "Total", TPlayed)
             ' Settings

@@ -17,6 +17,9 @@ Partial Public Class Form1
 
     Private Sub CS2_ChatScan(ByVal sender As Object, ByVal e As Axfscan.__K_Scan_ChatScanEvent) Handles CS2.ChatScan
         If Rennelin.IsUserScreenName(e.screenName) = False Then Exit Sub
+        ' Each If chain below cuts e.what_Said down to its argument, so each later chain is given
+        ' back the text as said, lest an argument such as "e ann" be taken as a command.
+        Dim said As String = e.what_Said
 
 #Region "Matcher"
 
@@ -28,7 +31,7 @@ Partial Public Class Form1
                 e.what_Said = e.what_Said.Substring(Len(trig) + 2)
 
                 For Each sr As String In PL.Items
-                    If InStr(sr.ToLower, e.what_Said) Then ArTmp.Add(sr)
+                    If InStr(sr.ToLower, e.what_Said.ToLower) Then ArTmp.Add(sr)
                 Next
 
                 If ArTmp.Count = 1 Then
@@ -70,7 +73,7 @@ Partial Public Class Form1
             If Not IsNumeric(e.what_Said) Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Use Numbers") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             Else
-                If e.what_Said > LstFav.Items.Count Then
+                If e.what_Said > LstFav.Items.Count Or e.what_Said < 1 Then
                     Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Index Not Found") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                     Exit Sub
                 End If
@@ -238,8 +241,10 @@ Partial Public Class Form1
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("No") & " " & Color1("Songs Have Been Played") & "")
             ElseIf Not IsNumeric(e.what_Said) Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Use Numbers Only") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
-            ElseIf e.what_Said > 5 Then
+            ElseIf e.what_Said > 5 Or e.what_Said < 1 Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Use Numbers 1-5 Only") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+            ElseIf Last.Items.Count < e.what_Said Then
+                Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Not Enough Songs Have Been Played") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             Else
                 Dim pr As String = e.what_Said + 1
                 Last.SelectedIndex = Last.Items.Count - e.what_Said
@@ -260,13 +265,13 @@ Partial Public Class Form1
             e.what_Said = e.what_Said.Substring(Len(trig) + 5)
             Dim lastNumber As String = Rennelin.GetLeftOf(e.what_Said, "?")
             e.what_Said = lastNumber
-            Dim gotolast As String = e.what_Said + 1
+            Dim gotolast As String = Val(e.what_Said) + 1
 
             If Last.Items.Count = 0 Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("No") & " " & Color1("Songs Have Been Played") & "")
             ElseIf Not IsNumeric(e.what_Said) Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Use Numbers Only") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
-            ElseIf e.what_Said > 5 Then
+            ElseIf e.what_Said > 5 Or e.what_Said < 1 Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Use Numbers 1-5 Only") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             ElseIf Last.Items.Count < gotolast Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Not Enough Songs Have Been Played") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
@@ -375,7 +380,7 @@ Partial Public Class Form1
 
             Dim ArTmp As New ArrayList
             For Each sr As String In ListBox2.Items
-                If InStr(sr.ToLower, e.what_Said) Then ArTmp.Add(sr)
+                If InStr(sr.ToLower, e.what_Said.ToLower) Then ArTmp.Add(sr)
             Next
 
             If ArTmp.Count = 0 Then
@@ -410,7 +415,7 @@ Partial Public Class Form1
                             kicks = Kstats.Read("Kicks", ListBox2.SelectedItem)
                         End If
 
-                        Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & e.screenName & ":") & " " & Color1("Ejects:") & " " & BoldIt("" & ejects & "") & " " & Color1("Kicks:") & " " & BoldIt("" & kicks & "") & " " & Color1("Allows:") & " " & BoldIt("" & allows & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+                        Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & ListBox2.SelectedItem & ":") & " " & Color1("Ejects:") & " " & BoldIt("" & ejects & "") & " " & Color1("Kicks:") & " " & BoldIt("" & kicks & "") & " " & Color1("Allows:") & " " & BoldIt("" & allows & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                         Exit Sub
                     End If
                 Next
@@ -454,7 +459,7 @@ Partial Public Class Form1
             e.what_Said = e.what_Said.Substring(Len(trig) + 5)
             Rennelin.LoadLvw(ListView3, Application.StartupPath & "\apps.lst", "|")
             For Each apps As ListViewItem In ListView3.Items
-                If InStr(apps.SubItems(1).Text.ToLower, e.what_Said) Then
+                If InStr(apps.SubItems(1).Text.ToLower, e.what_Said.ToLower) Then
                     System.Diagnostics.Process.Start(apps.SubItems(1).Text)
                     Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Loading....") & " " & BoldIt("" & apps.SubItems(0).Text & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                     Exit Sub
@@ -472,7 +477,7 @@ Partial Public Class Form1
             e.what_Said = e.what_Said.Substring(Len(trig) + 4)
             Rennelin.LoadLvw(ListView4, Application.StartupPath & "\dirs.lst", "|")
             For Each dirItem As ListViewItem In ListView4.Items
-                If InStr(dirItem.SubItems(1).Text.ToLower, e.what_Said) Then
+                If InStr(dirItem.SubItems(1).Text.ToLower, e.what_Said.ToLower) Then
                     System.Diagnostics.Process.Start(dirItem.SubItems(1).Text)
                     Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Opening Folder...") & " " & BoldIt("" & dirItem.SubItems(0).Text & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                     Exit Sub
@@ -480,7 +485,7 @@ Partial Public Class Form1
             Next
             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Folder Not Found:") & " " & BoldIt("" & e.what_Said & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             clsMemory.Flush()
-            ListView3.Items.Clear()
+            ListView4.Items.Clear()
 
 #End Region
 
@@ -504,6 +509,7 @@ Partial Public Class Form1
             End If
 
         End If
+        e.what_Said = said
 
 #End Region
 
@@ -520,7 +526,6 @@ Partial Public Class Form1
             ptimes = PlayTimes.Read("Play Times", Song)
             Dim ptimess As String
             ptimess = ptimes
-            PlayTimes.RemoveKey("Play Times", Song)
 
             Select Case sr.GetUpperBound(0)
                 Case 0
@@ -544,7 +549,8 @@ Partial Public Class Form1
 
             Dim it1 As String = PL.SelectedIndex
             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Renamed:") & " " & BoldIt("" & Song & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
-            Rename(mp.URL, "" & Dir & "\" & e.what_Said & IO.Path.GetExtension(mp.URL))
+            Rename(currsonger, "" & Dir & "\" & e.what_Said & IO.Path.GetExtension(currsonger))
+            PlayTimes.RemoveKey("Play Times", Song)
             Dim newly As String = e.what_Said
             PL.Items.Clear()
             Dirs.Items.Clear()
@@ -587,7 +593,7 @@ Partial Public Class Form1
 
             Dim mcar As New ArrayList
             For Each sr As String In PL.Items
-                If InStr(sr.ToLower, e.what_Said) Then mcar.Add(sr)
+                If InStr(sr.ToLower, e.what_Said.ToLower) Then mcar.Add(sr)
             Next
             Dim pct As String
             pct = GetPercent(mcar.Count, PL.Items.Count, 100)
@@ -738,6 +744,7 @@ Partial Public Class Form1
             SaveList(Application.StartupPath & "\notes.lst", n.ListBox1)
 
         End If
+        e.what_Said = said
 
 #End Region
 
@@ -761,6 +768,7 @@ Partial Public Class Form1
                 Exit Sub
             End If
         End If
+        e.what_Said = said
 
         If e.what_Said Like "kick *" Then
             e.what_Said = e.what_Said.Substring(5)
@@ -781,6 +789,7 @@ Partial Public Class Form1
                 Kstats.Save("Kicks", e.screenName, kicks)
             End If
         End If
+        e.what_Said = said
 
 #End Region
 
@@ -797,7 +806,7 @@ Partial Public Class Form1
         ElseIf e.what_Said Like "op *, *" Then
             e.what_Said = e.what_Said.Substring(3)
             If RoomCtl.RoomControl.RoomOwner = True Then
-                Dim opdets() As String = Split(e.what_Said, ", ")
+                Dim opdets() As String = Split(e.what_Said.ToLower, ", ")
                 Dim cars As New ArrayList
                 Dim opz() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
                 For i As Integer = 0 To opz.GetUpperBound(0) - 1
@@ -813,7 +822,7 @@ Partial Public Class Form1
 
                 For Each cop As String In cars
                     If InStr(Replace((cop).ToLower, " ", ""), Replace(opdets(0), " ", "")) Then
-                        If opdets(1) > 2 Then
+                        If Not IsNumeric(opdets(1)) OrElse opdets(1) > 2 Then
                             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Level 1 Or 2 Only") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                         Else
                             Dim lvi As New ListViewItem(cop)
@@ -833,7 +842,7 @@ Partial Public Class Form1
         ElseIf e.what_Said Like "deop *" Then
             e.what_Said = e.what_Said.Substring(5)
             If RoomCtl.RoomControl.RoomOwner = True Then
-                Dim opdets() As String = Split(e.what_Said, ", ")
+                Dim opdets() As String = Split(e.what_Said.ToLower, ", ")
                 Dim cars As New ArrayList
                 Dim opz() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
                 For i As Integer = 0 To opz.GetUpperBound(0) - 1
@@ -968,7 +977,7 @@ Partial Public Class Form1
             Dim parts() As String = Split(e.what_Said, "/")
             Dim one As Integer = parts(0)
             Dim two As Integer = parts(1)
-            Dim three As Integer = one / two
+            Dim three As Double = one / two
             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("" & one & " / " & two & " =") & " " & BoldIt("" & three & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
 
 #End Region
@@ -1166,7 +1175,7 @@ Partial Public Class Form1
                 e.what_Said = e.what_Said.Substring(Len(trig) + 3)
                 noteList.Clear()
                 For Each note As String In ListBox3.Items
-                    If InStr(Rennelin.Ltrim(note.ToLower), e.what_Said) Then noteList.Add(note)
+                    If InStr(Rennelin.Ltrim(note.ToLower), e.what_Said.ToLower) Then noteList.Add(note)
                 Next
                 If noteList.Count = 0 Then
                     Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("No Matches Found For:") & " " & BoldIt("" & e.what_Said & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
@@ -1186,7 +1195,7 @@ Partial Public Class Form1
 
         ElseIf e.what_Said Like "" & trig & "s *" Then
             e.what_Said = e.what_Said.Substring(Len(trig) + 2)
-            If CInt(e.what_Said) > sty.Count Then
+            If Not IsNumeric(e.what_Said) OrElse CInt(e.what_Said) > sty.Count OrElse CInt(e.what_Said) < 1 Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Invalid Style Integer") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             Else
                 Style = New INI(Application.StartupPath & "\" & sty(e.what_Said - 1) & ".ini")
@@ -1221,6 +1230,7 @@ Partial Public Class Form1
             End If
 
         End If
+        e.what_Said = said
 
 #End Region
 
@@ -1236,6 +1246,7 @@ Partial Public Class Form1
             MultiDef(e.what_Said, 1)
 
         End If
+        e.what_Said = said
 
         If e.what_Said Like "" & trig & "trig *" Then
             e.what_Said = e.what_Said.Substring(Len(trig) + 5)

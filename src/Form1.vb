@@ -176,13 +176,18 @@ Partial Public Class Form1
     ''' </summary>
     Public Shared CheckBT As String = Config.Read("Settings", "Balloon Tip", "")
     Public Shared trig As String = Config.Read("Settings", "Trigger", "")
-    Public Shared TPlayed As Integer = CInt(Timez.Read("Total", "Total", ""))
+    Public Shared TPlayed As Integer = CInt(Val(Timez.Read("Total", "Total", "")))
     ''' <summary>
     ''' Inside this class, this field hides the Visual Basic Dir function. Calls to that function
     ''' need its full qualification.
     ''' </summary>
     Dim Dir As String
     Dim Song As String
+    ''' <summary>
+    ''' The playlist indexes found unplayable since the last track that played. The retries stop
+    ''' once every entry (every favourite in mode 5) is among them.
+    ''' </summary>
+    Dim Unplayables As New List(Of Integer)
     Dim Title As String
     ''' <summary>
     ''' All three names are typed String, not only Track.

@@ -4,7 +4,9 @@ Public Class Form6
         e.DrawBackground()
         ' Any item containing "(" is treated as a section heading and drawn bold; every other item
         ' is drawn regular.
-        If InStr(CStr(ListBox1.Items(e.Index)), "(") <> 0 Then e.Graphics.DrawString(CStr(ListBox1.Items(e.Index)), New Font("Times New Roman", 9, FontStyle.Bold), Brushes.Black, e.Bounds.X, e.Bounds.Y) Else e.Graphics.DrawString(CStr(ListBox1.Items(e.Index)), New Font("Times New Roman", 9, FontStyle.Regular), Brushes.Black, e.Bounds.X, e.Bounds.Y)
+        Using itemFont As New Font("Times New Roman", 9, If(InStr(CStr(ListBox1.Items(e.Index)), "(") <> 0, FontStyle.Bold, FontStyle.Regular))
+            e.Graphics.DrawString(CStr(ListBox1.Items(e.Index)), itemFont, Brushes.Black, e.Bounds.X, e.Bounds.Y)
+        End Using
     End Sub
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
