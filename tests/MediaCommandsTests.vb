@@ -23,12 +23,18 @@ Public Class MediaCommandsTests
                           Dim first As String = F.PL.Items(0), second As String = F.PL.Items(1)
                           F.PL.SelectedIndex = 0
                           Assert.Contains("<b>" & first & "</b>", Chat.Ask("p", "Playing: "))
+                          Form1.Timez.RemoveKey("Total", "Total")
                           Assert.Contains("<b>" & second & "</b>", Chat.Ask("n", "Next: "))
                           Assert.Contains("<b>" & first & "</b>", Chat.Ask("b", "Back: "))
                           Chat.Ask("r", "Random: ")
                           Dim played As String = F.PL.SelectedItem
                           Assert.Contains("<b>" & played & "</b>", Chat.Ask("plast", "Playing: "))
                           Assert.Contains("Title: ", Chat.Ask("info", "Artist: "))
+                          Chat.Ask("plast 0", "Use Numbers 1-5 Only")
+                          Chat.Ask("last x?", "Use Numbers Only")
+                          F.Last.Items.Clear()
+                          F.Last.Items.Add(played)
+                          Chat.Ask("plast 2", "Not Enough Songs Have Been Played")
                           Chat.Say("n", "Bob Smith")
                           Chat.Pump(1.5)
                           Assert.Empty(Chat.Answers())
@@ -92,6 +98,9 @@ Public Class MediaCommandsTests
     Public Sub FavouritesAreAddedListedPlayedAndRemoved()
         KeepingCounts(Sub()
                           Dim second As String = F.PL.Items(1)
+                          F.PL.SelectedIndex = -1
+                          F.AddFavoriteToolStripMenuItem.PerformClick()
+                          Assert.Empty(F.LstFav.Items)
                           F.PL.SelectedIndex = 1
                           Assert.Contains("<b>#1</b>", Chat.Ask("addfav", "Favorite Song Added:"))
                           Chat.Ask("addfav", "Favorite Already Added")

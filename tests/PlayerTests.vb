@@ -30,11 +30,39 @@ Public Class PlayerTests
             File.WriteAllText(Path.Combine(Runner.Music, "Broken.mp3"), "not audio")
             Assert.Contains("<b>Broken</b>", Chat.Ask("p broken", "Unplayable Media:"))
             Chat.WaitFor("Random: ")
+            ' When every entry is unplayable, each is said and the retries end.
+            Dim saved() As Object = {F.PL.Items.Cast(Of Object).ToArray(), F.Dirs.Items.Cast(Of Object).ToArray()}
+            F.PL.Items.RemoveAt(0) : F.PL.Items.RemoveAt(0)
+            F.Dirs.Items.RemoveAt(0) : F.Dirs.Items.RemoveAt(0)
+            F.PL.Items.Add("Broken Too")
+            F.Dirs.Items.Add(Path.Combine(Runner.Music, "Broken.mp3"))
+            Chat.Ask("p too", "Unplayable Media:")
+            Chat.Pump(1)
+            Assert.Contains(Chat.Answers(), Function(l) l.Contains("<b>Broken</b>"))
+            F.PL.Items.Clear() : F.PL.Items.AddRange(saved(0))
+            F.Dirs.Items.Clear() : F.Dirs.Items.AddRange(saved(1))
         Finally
             F.Stp()
             F.PL.Items.RemoveAt(2)
             F.Dirs.Items.RemoveAt(2)
             File.Delete(Path.Combine(Runner.Music, "Broken.mp3"))
+        End Try
+    End Sub
+
+    <Fact()> _
+    Public Sub ATrackUnderASecondIsSaidWhenItEnds()
+        Media.Mp3(Path.Combine(Runner.Music, "Short.mp3"), 0.5, Nothing)
+        F.PL.Items.Add("Short")
+        F.Dirs.Items.Add(Path.Combine(Runner.Music, "Short.mp3"))
+        Try
+            Assert.Contains("<b>Short</b>", Chat.Ask("p short", "Playing: "))
+            F.PL.SelectedIndex = 1
+            Assert.Contains("<b>Short</b>", Chat.Ask("n", "Next: "))
+        Finally
+            F.Stp()
+            F.PL.Items.RemoveAt(2)
+            F.Dirs.Items.RemoveAt(2)
+            File.Delete(Path.Combine(Runner.Music, "Short.mp3"))
         End Try
     End Sub
 
@@ -85,6 +113,24 @@ Public Class PlayerTests
         Assert.Contains("<b>Bob Smith</b>", Chat.Ask("x bob", "Ignored:"))
         Assert.Contains("<b>Bob Smith</b>", Chat.Ask("unx bob", "Unignored:"))
         Assert.Contains("<b>nobody</b>", Chat.Ask("x nobody", "Unable To Find:"))
+        ' A search's argument is not a command of its own.
+        Chat.Ask("p e ann", "No Matches Found For:")
+        Chat.Pump(1)
+        Assert.Equal(1, Chat.Answers().Count)
+        Assert.Contains("Ann", File.ReadAllText(Path.Combine(Runner.Folder, "aol", "room.txt")))
+    End Sub
+
+    <Fact()> _
+    Public Sub WriteAndProfileFindTheOnlyOtherPersonHere()
+        Dim room As String = Path.Combine(Runner.Folder, "aol", "room.txt")
+        Dim people As String = File.ReadAllText(room)
+        File.WriteAllText(room, "Town Square - Lobby 42" & vbLf & Runner.User & vbLf & Runner.User & vbLf & "Ann" & vbLf)
+        Try
+            Assert.Contains("<b>Ann</b>", Chat.Ask("write ann", "Opening Blank Email For:"))
+            Assert.Contains("<b>Ann</b>", Chat.Ask("pro ann", "Viewing Profile For:"))
+        Finally
+            File.WriteAllText(room, people)
+        End Try
     End Sub
 
     <Fact()> _

@@ -130,6 +130,7 @@ Public Class RoomCommandsTests
         Chat.Ask("msn?", "MSN:")
         Chat.Ask("myspace?", "www.myspace.com/")
         Chat.Ask("notes?", "Notes Saved:")
+        Assert.Contains("<b>3.5</b>", Chat.Ask("divide 7 / 2", "7 / 2 ="))
     End Sub
 
     <Fact()> _

@@ -24,6 +24,8 @@ Public Class StartTests
             File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
         Next
         File.AppendAllText(Path.Combine(dir, "Config.ini"), "user=Someone" & vbLf)
+        ' With no Timez.ini the total played and the run times start at 0.
+        File.Delete(Path.Combine(dir, "Timez.ini"))
         File.WriteAllText(Path.Combine(dir, "aol", "signon.txt"), Runner.User)
         Dim start As New ProcessStartInfo("mono", "AudioBlast2.exe") With {.WorkingDirectory = dir, .UseShellExecute = False}
         start.EnvironmentVariables("AOL_STANDIN") = Path.Combine(dir, "aol")
