@@ -51,8 +51,8 @@ Module WebStandin
                 body = Encoding.UTF8.GetBytes("<html><body>Not Found</body></html>")
             End If
             ' No Content-Length: the body ends when the connection closes. Mono holds a response with
-            ' a length on its connection until it is disposed, and the program never disposes them,
-            ' so its third request through the proxy would wait for a free connection forever.
+            ' a length on its connection until it is disposed, so a reader the program left open
+            ' would make its later requests through the proxy wait for a free connection.
             Dim head As String = "HTTP/1.0 " & status & vbCrLf & "Content-Type: " & contentType & vbCrLf & _
                 "Connection: close" & vbCrLf & vbCrLf
             Dim headBytes() As Byte = Encoding.ASCII.GetBytes(head)
