@@ -204,10 +204,6 @@ Public Class CustomGDIBtn
 #End Region
 
 #Region " Enumerators "
-	''' <summary>
-	''' Numbered from 1 to match the Case values in the VisualTheme setter and the initial Theme of
-	''' 1.
-	''' </summary>
 	Enum VisualThemes
 		[Win32] = 1
 		[Flat] = 2
@@ -230,11 +226,11 @@ Public Class CustomGDIBtn
 	''' </summary>
 	Private Txt As String
 	''' <summary>
-	''' Starts at 1 (Win32) without running the VisualTheme setter. The field initializers below
-	''' must hold the same colours as Case 1 for the reported theme to match what is drawn, and they
-	''' do.
+	''' Starts at Win32 without running the VisualTheme setter. The field initializers below must
+	''' hold the same colours as the Win32 case for the reported theme to match what is drawn, and
+	''' they do.
 	''' </summary>
-	Private Theme As Integer = 1
+	Private Theme As Integer = VisualThemes.Win32
 	''' <summary>
 	''' KnownColor values resolve to the current system colours. Presets built from them follow the
 	''' Windows colour scheme; the fixed ARGB presets do not.
@@ -839,10 +835,8 @@ Public Class CustomGDIBtn
 			' switch. A new state field needs an assignment in each of those nine cases. Custom
 			' (10), and any number outside 1 to 10, change nothing but the stored number.
 			Theme = Value
-			' Cases are matched on the integer values of VisualThemes. Renumbering the enum would
-			' change which colour set each name selects.
 			Select Case Theme
-				Case 1 'Win32
+				Case VisualThemes.Win32
 					UpBack1 = Color.FromKnownColor(KnownColor.Control)
 					UpBack2 = Color.FromKnownColor(KnownColor.Control)
 					UpBack3 = Color.FromKnownColor(KnownColor.Control)
@@ -901,7 +895,7 @@ Public Class CustomGDIBtn
 					' style: bold for LunaBlue and Chrome, regular for the rest. Any bold, italic,
 					' underline or strikeout set earlier is lost when a preset is chosen.
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Regular)
-				Case 2 'Flat
+				Case VisualThemes.Flat
 					UpBack1 = Color.FromKnownColor(KnownColor.Control)
 					UpBack2 = Color.FromKnownColor(KnownColor.Control)
 					UpBack3 = Color.FromKnownColor(KnownColor.Control)
@@ -957,7 +951,7 @@ Public Class CustomGDIBtn
 					DisOutlineLt = Color.FromKnownColor(KnownColor.Control)
 					DisText = Color.FromKnownColor(KnownColor.ControlDark)
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Regular)
-				Case 3 'Popup
+				Case VisualThemes.Popup
 					UpBack1 = Color.FromKnownColor(KnownColor.Control)
 					UpBack2 = Color.FromKnownColor(KnownColor.Control)
 					UpBack3 = Color.FromKnownColor(KnownColor.Control)
@@ -1014,7 +1008,7 @@ Public Class CustomGDIBtn
 					DisOutlineLt = Color.FromKnownColor(KnownColor.Control)
 					DisText = Color.FromKnownColor(KnownColor.ControlDark)
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Regular)
-				Case 4 'Flat Popup
+				Case VisualThemes.FlatPopup
 					UpBack1 = Color.FromKnownColor(KnownColor.Control)
 					UpBack2 = Color.FromKnownColor(KnownColor.Control)
 					UpBack3 = Color.FromKnownColor(KnownColor.Control)
@@ -1070,7 +1064,7 @@ Public Class CustomGDIBtn
 					DisOutlineLt = Color.FromKnownColor(KnownColor.Control)
 					DisText = Color.FromKnownColor(KnownColor.ControlDark)
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Regular)
-				Case 5 'Systemglass
+				Case VisualThemes.SystemGlass
 					UpBack1 = Color.FromKnownColor(KnownColor.ControlLightLight)
 					UpBack2 = Color.FromKnownColor(KnownColor.ControlLight)
 					UpBack3 = Color.FromKnownColor(KnownColor.Control)
@@ -1124,7 +1118,7 @@ Public Class CustomGDIBtn
 					DisOutlineLt = Color.FromKnownColor(KnownColor.ControlLightLight)
 					DisText = Color.FromKnownColor(KnownColor.ControlDark)
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Regular)
-				Case 6 'LunaBlue
+				Case VisualThemes.LunaBlue
 					UpBack1 = Color.White
 					UpBack2 = Color.FromArgb(255, 200, 225, 255)
 					UpBack3 = Color.FromArgb(255, 130, 175, 250)
@@ -1181,7 +1175,7 @@ Public Class CustomGDIBtn
 					DisOutlineLt = Color.FromArgb(255, 200, 225, 255)
 					DisText = Color.FromArgb(255, 130, 175, 250)
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Bold)
-				Case 7 'VisualStudio2005
+				Case VisualThemes.VisualStudio05
 					UpBack1 = Color.FromKnownColor(KnownColor.ControlLightLight)
 					UpBack2 = Color.FromKnownColor(KnownColor.Control)
 					UpBack3 = Color.FromKnownColor(KnownColor.Control)
@@ -1237,7 +1231,7 @@ Public Class CustomGDIBtn
 					DisOutlineLt = Color.FromKnownColor(KnownColor.Control)
 					DisText = Color.FromKnownColor(KnownColor.ControlDark)
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Regular)
-				Case 8 'Office2007
+				Case VisualThemes.Office2007
 					UpBack1 = Color.White
 					UpBack2 = Color.FromArgb(255, 240, 240, 245)
 					UpBack3 = Color.FromArgb(255, 200, 205, 215)
@@ -1291,7 +1285,7 @@ Public Class CustomGDIBtn
 					DisOutlineLt = Color.FromArgb(255, 200, 205, 215)
 					DisText = Color.White
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Regular)
-				Case 9 'Chrome
+				Case VisualThemes.Chrome
 					'Up
 					UpBack1 = Color.White
 					UpBack2 = Color.Silver
@@ -1351,7 +1345,7 @@ Public Class CustomGDIBtn
 					MyBase.Font = New Font(MyBase.Font.Name, MyBase.Font.Size, FontStyle.Bold)
 				' Leaves every colour and the font as they are. The colour setters route through
 				' here so the value they just stored survives.
-				Case 10 'Custom
+				Case VisualThemes.Custom
 					'do nothing, properties are either their own, or the custom properties, but not a default theme
 			End Select
 			' Repaints with the new Up or Disabled colours. If the pointer is over the button, the

@@ -8,10 +8,10 @@ Partial Public Class Form1
     ''' <summary>America Online and general commands without arguments.</summary>
     Private Sub CS6_ChatScan(ByVal sender As Object, ByVal e As Axfscan.__K_Scan_ChatScanEvent) Handles CS6.ChatScan
         If Rennelin.IsUserScreenName(e.screenName) = False Then Exit Sub
-        Dim WacUp As String = e.what_Said.ToLower
-        If Not WacUp.StartsWith(trig.ToLower) Then Exit Sub
+        Dim LowerText As String = e.what_Said.ToLower
+        If Not LowerText.StartsWith(trig.ToLower) Then Exit Sub
 
-        Select Case WacUp.Substring(Len(trig))
+        Select Case LowerText.Substring(Len(trig))
 
 #Region "AOL"
             Case "msn?"

@@ -17,11 +17,10 @@ Partial Public Class Form1
         Return System.Net.WebUtility.HtmlEncode(System.Net.WebUtility.HtmlDecode(value))
     End Function
 
-    Sub Definitionz(ByVal nga As String)
+    Sub Definitionz(ByVal Word As String)
         On Error GoTo err1
 
-        Dim enc As System.Text.Encoding = System.Text.Encoding.ASCII
-        Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://www.wordsmyth.net/live/home.php?script=search&matchent=" & Uri.EscapeDataString(nga) & "&matchtype=exact" & """")
+        Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://www.wordsmyth.net/live/home.php?script=search&matchent=" & Uri.EscapeDataString(Word) & "&matchtype=exact" & """")
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
 
         TextBox3.Text = sr.ReadToEnd()
@@ -50,7 +49,7 @@ Partial Public Class Form1
 
         ' The leading closing tags end any underline, bold, italic or strike left open before the
         ' font face and colour are applied.
-        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.BoldIt("" & AsChatText(nga) & ":") & " " & Rennelin.Color1("" & AsChatText(EG(0)) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.BoldIt("" & AsChatText(Word) & ":") & " " & Rennelin.Color1("" & AsChatText(EG(0)) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
 
 
         Exit Sub
@@ -62,13 +61,12 @@ err1:
 #End Region
 
 #Region "Multidefinitions"
-    Sub MultiDef(ByVal nga As String, ByVal DefNum As String)
+    Sub MultiDef(ByVal Word As String, ByVal DefNum As String)
 
         On Error GoTo err1
 
 
-        Dim enc As System.Text.Encoding = System.Text.Encoding.ASCII
-        Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://www.wordsmyth.net/live/home.php?script=search&matchent=" & Uri.EscapeDataString(nga) & "&matchtype=exact" & """")
+        Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://www.wordsmyth.net/live/home.php?script=search&matchent=" & Uri.EscapeDataString(Word) & "&matchtype=exact" & """")
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
 
         TextBox3.Text = sr.ReadToEnd()
@@ -109,7 +107,6 @@ err1:
 
         On Error GoTo err1
 
-        Dim enc As System.Text.Encoding = System.Text.Encoding.ASCII
         Dim req As System.Net.WebRequest = System.Net.HttpWebRequest.Create("http://123-baby-names.com/search.php?sort=2&origin=&p=" & Uri.EscapeDataString(Name) & "&submit=submitted" & """")
         Dim sr As New System.IO.StreamReader(req.GetResponse.GetResponseStream)
 
@@ -278,15 +275,15 @@ err1:
         ' Messages from screen names that are not the user's own are ignored. The command match
         ' ignores case.
         If Rennelin.IsUserScreenName(screenName) = False Then Exit Sub 'Check to see if who sent the messege is a user screenname
-        Dim WacUp As String = text.ToLower
-        If WacUp = "test" Then
+        Dim LowerText As String = text.ToLower
+        If LowerText = "test" Then
             Rennelin.Chatsend("working dawg")
         End If
         ' The media player's commands stand alone after the trigger, as "n" or "vol?" when no
         ' trigger is set.
-        If Not WacUp.StartsWith(trig.ToLower) Then Exit Sub
+        If Not LowerText.StartsWith(trig.ToLower) Then Exit Sub
         Try
-            Select Case WacUp.Substring(trig.Length)
+            Select Case LowerText.Substring(trig.Length)
                 Case "r" : random()
                 Case "p" : PlaySelected()
                 Case "n" : Nxt()
@@ -359,8 +356,8 @@ err1:
 
         ElseIf version > Ver Then
             Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.BoldIt("Audio Blast 2") & " " & Rennelin.Color1("Update Available At") & " " & Rennelin.BoldIt("Quarebex-Inc.example<") & "")
-            Dim resulta As String = CStr(MsgBox("Update Available, Would You Like To Download The Update Now?", MsgBoxStyle.YesNo + MsgBoxStyle.SystemModal, Nothing))
-            If resulta = vbYes Then
+            Dim Answer As MsgBoxResult = MsgBox("Update Available, Would You Like To Download The Update Now?", MsgBoxStyle.YesNo + MsgBoxStyle.SystemModal, Nothing)
+            If Answer = vbYes Then
                 Updater.Show()
                 Updater.getupdates()
             End If
@@ -383,11 +380,11 @@ err1:
             NotifyIcon1.ShowBalloonTip(1, "Audio Blast 2", "No Updates Available.", ToolTipIcon.Info)
 
         ElseIf version > Ver Then
-            Dim resulta As String = CStr(MsgBox("Update Available, Would You Like To Download The Update Now?", MsgBoxStyle.YesNo + MsgBoxStyle.SystemModal, Nothing))
-            If resulta = vbYes Then
+            Dim Answer As MsgBoxResult = MsgBox("Update Available, Would You Like To Download The Update Now?", MsgBoxStyle.YesNo + MsgBoxStyle.SystemModal, Nothing)
+            If Answer = vbYes Then
                 Updater.Show()
                 Updater.getupdates()
-            ElseIf resulta = vbNo Then
+            ElseIf Answer = vbNo Then
                 MsgBox("Update Available At Quarebex-Inc.example", MsgBoxStyle.SystemModal)
             End If
         ElseIf Ver > version Then
@@ -406,11 +403,11 @@ err1:
             MsgBox("No Updates Available.", MsgBoxStyle.SystemModal)
 
         ElseIf version > Ver Then
-            Dim resulta As String = CStr(MsgBox("Update Available, Would You Like To Download The Update Now?", MsgBoxStyle.YesNo + MsgBoxStyle.SystemModal, Nothing))
-            If resulta = vbYes Then
+            Dim Answer As MsgBoxResult = MsgBox("Update Available, Would You Like To Download The Update Now?", MsgBoxStyle.YesNo + MsgBoxStyle.SystemModal, Nothing)
+            If Answer = vbYes Then
                 Updater.Show()
                 Updater.getupdates()
-            ElseIf resulta = vbNo Then
+            ElseIf Answer = vbNo Then
                 MsgBox("Update Available At Quarebex-Inc.example", MsgBoxStyle.SystemModal)
             End If
         ElseIf Ver > version Then

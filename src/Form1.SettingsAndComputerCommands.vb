@@ -47,9 +47,9 @@ Partial Public Class Form1
     ''' <summary>Text appearance, room owner and computer commands without arguments.</summary>
     Private Sub CS5_ChatScan(ByVal sender As Object, ByVal e As Axfscan.__K_Scan_ChatScanEvent) Handles CS5.ChatScan
         If Rennelin.IsUserScreenName(e.screenName) = False Then Exit Sub
-        Dim WacUp As String = e.what_Said.ToLower
-        If Not WacUp.StartsWith(trig.ToLower) Then Exit Sub
-        Dim Cmd As String = WacUp.Substring(Len(trig))
+        Dim LowerText As String = e.what_Said.ToLower
+        If Not LowerText.StartsWith(trig.ToLower) Then Exit Sub
+        Dim Cmd As String = LowerText.Substring(Len(trig))
 
         Select Case Cmd
 

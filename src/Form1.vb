@@ -159,9 +159,6 @@ Partial Public Class Form1
         MyBase.Dispose(disposing)
     End Sub
 
-#Region " Static Instance "
-#End Region
-
     ''' <summary>
     ''' Shared fields start in the order they are written. These INI objects must stay above the
     ''' reads that follow, or Config would still be Nothing when CheckBT and trig read from it.
