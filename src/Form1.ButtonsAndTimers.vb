@@ -118,11 +118,11 @@ Partial Public Class Form1
         btnPlay.Visible = Not playing
     End Sub
 
-    ''' <summary>Each minute of the idler: every int1 minutes the reason and the minutes idle go to the room.</summary>
+    ''' <summary>Each minute of the idler: every IdleInterval minutes the reason and the minutes idle go to the room.</summary>
     Private Sub IdleTmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IdleTmr.Tick
         mins += 1
-        If int1 > 0 AndAlso mins Mod int1 = 0 AndAlso isend Then
-            Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Idle:") & " " & BoldIt("" & rsn & "") & " " & Color1("Minutes:") & " " & BoldIt("" & mins & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+        If IdleInterval > 0 AndAlso mins Mod IdleInterval = 0 AndAlso isend Then
+            Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Idle:") & " " & BoldIt("" & IdleReason & "") & " " & Color1("Minutes:") & " " & BoldIt("" & mins & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
         End If
     End Sub
 

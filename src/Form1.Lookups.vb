@@ -27,19 +27,19 @@ Partial Public Class Form1
             ul.Add(findings(i))
         Next
         For Each item As String In ul
-            Dim blah As New ArrayList()
+            Dim Matched As New ArrayList()
             ' The room entry and user are both lowercased, so the match ignores case.
             If InStr(Rennelin.Ltrim(item.ToLower), user.ToLower) Then
-                blah.Add(item)
-                ' blah is rebuilt for every entry, so blah(0) is always the entry that just
+                Matched.Add(item)
+                ' Matched is rebuilt for every entry, so Matched(0) is always the entry that just
                 ' matched.
                 Select Case ul.Count
                     Case 0
                         Rennelin.Chatsend("error: user not found")
                         Exit Sub
                     Case Else
-                        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Opening Blank Email For:") & " " & Rennelin.BoldIt("" & blah(0) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
-                        Rennelin.WriteMail(blah(0))
+                        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Opening Blank Email For:") & " " & Rennelin.BoldIt("" & Matched(0) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+                        Rennelin.WriteMail(Matched(0))
                         Exit Sub
                 End Select
             End If
@@ -114,16 +114,16 @@ Err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
             ul.Add(findings(i))
         Next
         For Each item As String In ul
-            Dim blah As New ArrayList()
+            Dim Matched As New ArrayList()
             If InStr(Rennelin.Ltrim(item.ToLower), user.ToLower) Then
-                blah.Add(item)
+                Matched.Add(item)
                 Select Case ul.Count
                     Case 0
                         Rennelin.Chatsend("error: user not found")
                         Exit Sub
                     Case Else
-                        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Viewing Profile For:") & " " & Rennelin.BoldIt("" & blah(0) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
-                        Rennelin.AolUrl("http://memberdirectory.aol.com/aolus/profile?urlman=sn%3D" & blah(0))
+                        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Viewing Profile For:") & " " & Rennelin.BoldIt("" & Matched(0) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+                        Rennelin.AolUrl("http://memberdirectory.aol.com/aolus/profile?urlman=sn%3D" & Matched(0))
                         Exit Sub
                 End Select
             End If
@@ -149,21 +149,21 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         s.Close()
         ' Each pair of splits takes the text after the first marker and up to the next end marker.
         ' For example, "<B CLASS=obsTempTextA>72&deg;" gives "72".
-        Dim blah() As String = Split(TextBox1.Text, "<B CLASS=obsTempTextA>")
-        Dim blah2() As String = Split(blah(1), "&")
-        Dim blah3() As String = Split(TextBox1.Text, "Right Now for</B><BR>")
-        Dim blah4() As String = Split(blah3(1), "<BR>")
-        Dim blah5() As String = Split(TextBox1.Text, "=><BR><B CLASS=obsTextA>")
-        Dim blah6() As String = Split(blah5(1), "</B>")
-        Dim blah7() As String = Split(TextBox1.Text, "Humidity:</td>")
-        Dim blah8() As String = Split(blah7(1), "%")
+        Dim TempParts() As String = Split(TextBox1.Text, "<B CLASS=obsTempTextA>")
+        Dim Temperature() As String = Split(TempParts(1), "&")
+        Dim PlaceParts() As String = Split(TextBox1.Text, "Right Now for</B><BR>")
+        Dim Place() As String = Split(PlaceParts(1), "<BR>")
+        Dim ConditionParts() As String = Split(TextBox1.Text, "=><BR><B CLASS=obsTextA>")
+        Dim Condition() As String = Split(ConditionParts(1), "</B>")
+        Dim HumidityParts() As String = Split(TextBox1.Text, "Humidity:</td>")
+        Dim HumidityCell() As String = Split(HumidityParts(1), "%")
         ' The humidity cell is cut at "%" first. Then the text after "TextA\">" and before "</td>"
         ' is kept.
-        Dim blah9() As String = Split(blah8(0), "TextA"">")
-        Dim blah10() As String = Split(blah9(1), "</td>")
-        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Location:") & " " & Rennelin.BoldIt("" & blah4(0) & "") & " " & Rennelin.Color1("Temperature:") & " " & Rennelin.BoldIt("" & blah2(0) & "°F") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+        Dim HumidityTextParts() As String = Split(HumidityCell(0), "TextA"">")
+        Dim Humidity() As String = Split(HumidityTextParts(1), "</td>")
+        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Location:") & " " & Rennelin.BoldIt("" & Place(0) & "") & " " & Rennelin.Color1("Temperature:") & " " & Rennelin.BoldIt("" & Temperature(0) & "°F") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
         Rennelin.Wait(400)
-        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Condition:") & " " & Rennelin.BoldIt("" & blah6(0) & "") & " " & Rennelin.Color1("Humidity:") & " " & Rennelin.BoldIt("" & blah10(0) & "%") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Condition:") & " " & Rennelin.BoldIt("" & Condition(0) & "") & " " & Rennelin.Color1("Humidity:") & " " & Rennelin.BoldIt("" & Humidity(0) & "%") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
     End Sub
     ''' <summary>
     ''' Scrapes the page the same way as DefaultWeather. Any failure, whether network or a missing
@@ -175,19 +175,19 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         Dim s As StreamReader = New StreamReader(r.GetResponse.GetResponseStream)
         TextBox1.Text = s.ReadToEnd()
         s.Close()
-        Dim blah() As String = Split(TextBox1.Text, "<B CLASS=obsTempTextA>")
-        Dim blah2() As String = Split(blah(1), "&")
-        Dim blah3() As String = Split(TextBox1.Text, "Right Now for</B><BR>")
-        Dim blah4() As String = Split(blah3(1), "<BR>")
-        Dim blah5() As String = Split(TextBox1.Text, "=><BR><B CLASS=obsTextA>")
-        Dim blah6() As String = Split(blah5(1), "</B>")
-        Dim blah7() As String = Split(TextBox1.Text, "Humidity:</td>")
-        Dim blah8() As String = Split(blah7(1), "%")
-        Dim blah9() As String = Split(blah8(0), "TextA"">")
-        Dim blah10() As String = Split(blah9(1), "</td>")
-        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Location:") & " " & Rennelin.BoldIt("" & blah4(0) & "") & " " & Rennelin.Color1("Temperature:") & " " & Rennelin.BoldIt("" & blah2(0) & "°F") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+        Dim TempParts() As String = Split(TextBox1.Text, "<B CLASS=obsTempTextA>")
+        Dim Temperature() As String = Split(TempParts(1), "&")
+        Dim PlaceParts() As String = Split(TextBox1.Text, "Right Now for</B><BR>")
+        Dim Place() As String = Split(PlaceParts(1), "<BR>")
+        Dim ConditionParts() As String = Split(TextBox1.Text, "=><BR><B CLASS=obsTextA>")
+        Dim Condition() As String = Split(ConditionParts(1), "</B>")
+        Dim HumidityParts() As String = Split(TextBox1.Text, "Humidity:</td>")
+        Dim HumidityCell() As String = Split(HumidityParts(1), "%")
+        Dim HumidityTextParts() As String = Split(HumidityCell(0), "TextA"">")
+        Dim Humidity() As String = Split(HumidityTextParts(1), "</td>")
+        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Location:") & " " & Rennelin.BoldIt("" & Place(0) & "") & " " & Rennelin.Color1("Temperature:") & " " & Rennelin.BoldIt("" & Temperature(0) & "°F") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
         Rennelin.Wait(400)
-        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Condition:") & " " & Rennelin.BoldIt("" & blah6(0) & "") & " " & Rennelin.Color1("Humidity:") & " " & Rennelin.BoldIt("" & blah10(0) & "%") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+        Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Condition:") & " " & Rennelin.BoldIt("" & Condition(0) & "") & " " & Rennelin.Color1("Humidity:") & " " & Rennelin.BoldIt("" & Humidity(0) & "%") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
         Exit Sub
 err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Error:") & " " & Rennelin.BoldIt("Invalid Zipcode") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
     End Sub

@@ -143,16 +143,16 @@ Partial Public Class Form1
                     e.what_Said = e.what_Said.Substring(5)
                     For Each lvi As ListViewItem In ListView1.Items
                         If e.screenName.ToLower = lvi.Text.ToLower Then
-                            Dim who As String = lvi.SubItems(1).Text
-                            If who = "1" Then
-                                Dim ex1() As String = Split(e.what_Said.ToLower, ", ")
-                                Dim rms As New ArrayList
-                                Dim rma() As String = Split(AddRoom(False), ",")
-                                For i = 0 To rma.GetUpperBound(0) - 1
-                                    rms.Add(rma(i))
+                            Dim Level As String = lvi.SubItems(1).Text
+                            If Level = "1" Then
+                                Dim opdets() As String = Split(e.what_Said.ToLower, ", ")
+                                Dim RoomNames As New ArrayList
+                                Dim RoomList() As String = Split(AddRoom(False), ",")
+                                For i = 0 To RoomList.GetUpperBound(0) - 1
+                                    RoomNames.Add(RoomList(i))
                                 Next
                                 For Each il As ListViewItem In ListView1.Items
-                                    If InStr(Replace(il.Text.ToLower, " ", ""), Replace(ex1(0), " ", "")) Then
+                                    If InStr(Replace(il.Text.ToLower, " ", ""), Replace(opdets(0), " ", "")) Then
                                         If il.SubItems(1).Text = "1" Then
                                             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Cannot Remove Level 1 Operator") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                                         ElseIf il.SubItems(1).Text = "2" Then
@@ -163,8 +163,8 @@ Partial Public Class Form1
                                         End If
                                     End If
                                 Next
-                                For Each il2 As String In rms
-                                    If InStr(Replace(il2.ToLower, " ", ""), Replace(ex1(0), " ", "")) Then
+                                For Each il2 As String In RoomNames
+                                    If InStr(Replace(il2.ToLower, " ", ""), Replace(opdets(0), " ", "")) Then
                                         Dim lviz As New ListViewItem(il2)
                                         Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & lviz.Text & ":") & " " & Color1("Is Not An Operator") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                                         Exit Sub
@@ -180,29 +180,29 @@ Partial Public Class Form1
                 e.what_Said = e.what_Said.Substring(3)
                 For Each lvi As ListViewItem In ListView1.Items
                     If e.screenName.ToLower = lvi.Text.ToLower Then
-                        Dim who As String = lvi.SubItems(1).Text
-                        If who = "1" Then
-                            Dim ex1() As String = Split(e.what_Said.ToLower, ", ")
-                            Dim rms As New ArrayList
-                            Dim rma() As String = Split(AddRoom(False), ",")
-                            For i = 0 To rma.GetUpperBound(0) - 1
-                                rms.Add(FixScreenName(rma(i)))
+                        Dim Level As String = lvi.SubItems(1).Text
+                        If Level = "1" Then
+                            Dim opdets() As String = Split(e.what_Said.ToLower, ", ")
+                            Dim RoomNames As New ArrayList
+                            Dim RoomList() As String = Split(AddRoom(False), ",")
+                            For i = 0 To RoomList.GetUpperBound(0) - 1
+                                RoomNames.Add(FixScreenName(RoomList(i)))
                             Next
                             For Each il As ListViewItem In ListView1.Items
-                                If InStr(Replace(il.Text.ToLower, " ", ""), Replace(ex1(0), " ", "")) Then
+                                If InStr(Replace(il.Text.ToLower, " ", ""), Replace(opdets(0), " ", "")) Then
                                     Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Operator Already Exists:") & " " & BoldIt("" & il.Text & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                                     SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
                                     Exit Sub
                                 End If
                             Next
-                            For Each il2 As String In rms
-                                If InStr(Replace(il2.ToLower, " ", ""), Replace(ex1(0), " ", "")) Then
+                            For Each il2 As String In RoomNames
+                                If InStr(Replace(il2.ToLower, " ", ""), Replace(opdets(0), " ", "")) Then
                                     Dim lviz As New ListViewItem(il2)
-                                    If ex1(1) = "2" Then
-                                        lviz.SubItems.Add(ex1(1))
+                                    If opdets(1) = "2" Then
+                                        lviz.SubItems.Add(opdets(1))
                                         ListView1.Items.Add(lviz)
                                         SaveLvw(Application.StartupPath & "\Ops.lst", ListView1, "@")
-                                        Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Operator Added:") & " " & BoldIt("" & lviz.Text & "") & " " & Color1("Level:") & " " & BoldIt("" & ex1(1) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+                                        Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Operator Added:") & " " & BoldIt("" & lviz.Text & "") & " " & Color1("Level:") & " " & BoldIt("" & opdets(1) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                                     Else
                                         Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Only Level 2 Operators Can Be Added") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
                                     End If
@@ -220,12 +220,12 @@ Partial Public Class Form1
             If RoomOwner() Then
                 For Each lvi As ListViewItem In ListView1.Items
                     If e.screenName.ToLower = lvi.Text.ToLower Then
-                        Dim who = lvi.SubItems(1).Text
-                        If who = "1" Then
-                            Dim rms As New ArrayList
-                            Dim rma() As String = Split(AddRoom(False), ",")
-                            For i = 0 To rma.GetUpperBound(0) - 1
-                                rms.Add(FixScreenName(rma(i)))
+                        Dim Level = lvi.SubItems(1).Text
+                        If Level = "1" Then
+                            Dim RoomNames As New ArrayList
+                            Dim RoomList() As String = Split(AddRoom(False), ",")
+                            For i = 0 To RoomList.GetUpperBound(0) - 1
+                                RoomNames.Add(FixScreenName(RoomList(i)))
                             Next
                             For Each il As ListViewItem In ListView2.Items
                                 If InStr(Replace(il.Text.ToLower, " ", ""), Replace(e.what_Said.ToLower, " ", "")) Then
@@ -233,7 +233,7 @@ Partial Public Class Form1
                                     Exit Sub
                                 End If
                             Next
-                            For Each il2 As String In rms
+                            For Each il2 As String In RoomNames
                                 If InStr(Replace(il2.ToLower, " ", ""), Replace(e.what_Said.ToLower, " ", "")) Then
                                     Dim lviz As New ListViewItem(il2)
                                     lviz.SubItems.Add("immune")
@@ -254,12 +254,12 @@ Partial Public Class Form1
             If RoomOwner() Then
                 For Each lvi As ListViewItem In ListView1.Items
                     If e.screenName.ToLower = lvi.Text.ToLower Then
-                        Dim who = lvi.SubItems(1).Text
-                        If who = "1" Then
-                            Dim rms As New ArrayList
-                            Dim rma() As String = Split(AddRoom(False), ",")
-                            For i = 0 To rma.GetUpperBound(0) - 1
-                                rms.Add(rma(i))
+                        Dim Level = lvi.SubItems(1).Text
+                        If Level = "1" Then
+                            Dim RoomNames As New ArrayList
+                            Dim RoomList() As String = Split(AddRoom(False), ",")
+                            For i = 0 To RoomList.GetUpperBound(0) - 1
+                                RoomNames.Add(RoomList(i))
                             Next
                             For Each il As ListViewItem In ListView2.Items
                                 If InStr(Replace(il.Text.ToLower, " ", ""), Replace(e.what_Said.ToLower, " ", "")) Then

@@ -30,7 +30,7 @@ Partial Public Class Form1
             ' The file name is split on " - " to fill the tag fields. For example, "A - B - C" has
             ' upper bound 2, so artist is A, track is B and title is C. With five or more parts,
             ' the whole name becomes the title.
-            Dim mass() As String = Split(Song, " - ")
+            Dim SongParts() As String = Split(Song, " - ")
             mp.URL = p
             mp.Ctlcontrols.play()
             ' Waits until playback is past one second, the player has queued an error, or playback
@@ -120,27 +120,27 @@ Partial Public Class Form1
             Chat = Replace(Chat, "{type}", "" + System.IO.Path.GetExtension(p) + "")
             Chat = Replace(Chat, "{path}", "" + p + "")
             Chat = Replace(Chat, "{song}", "" + Song + "")
-            Select Case mass.GetUpperBound(0)
+            Select Case SongParts.GetUpperBound(0)
                 Case 0
-                    Chat = Replace(Chat, "{title}", mass(0))
+                    Chat = Replace(Chat, "{title}", SongParts(0))
                     Chat = Replace(Chat, "{artist}", "N/A")
                     Chat = Replace(Chat, "{album}", "N/A")
                     Chat = Replace(Chat, "{track}", "N/A")
                 Case 1
-                    Chat = Replace(Chat, "{artist}", mass(0))
-                    Chat = Replace(Chat, "{title}", mass(1))
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{title}", SongParts(1))
                     Chat = Replace(Chat, "{album}", "N/A")
                     Chat = Replace(Chat, "{track}", "N/A")
                 Case 2
-                    Chat = Replace(Chat, "{artist}", mass(0))
-                    Chat = Replace(Chat, "{track}", mass(1))
-                    Chat = Replace(Chat, "{title}", mass(2))
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{track}", SongParts(1))
+                    Chat = Replace(Chat, "{title}", SongParts(2))
                     Chat = Replace(Chat, "{album}", "N/A")
                 Case 3
-                    Chat = Replace(Chat, "{artist}", mass(0))
-                    Chat = Replace(Chat, "{album}", mass(1))
-                    Chat = Replace(Chat, "{track}", mass(2))
-                    Chat = Replace(Chat, "{title}", mass(3))
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{album}", SongParts(1))
+                    Chat = Replace(Chat, "{track}", SongParts(2))
+                    Chat = Replace(Chat, "{title}", SongParts(3))
                 Case Else
                     Chat = Replace(Chat, "{artist}", "N/A")
                     Chat = Replace(Chat, "{album}", "N/A")
@@ -184,7 +184,7 @@ Partial Public Class Form1
 
             If censor = True Then Song = Profanity(Song)
 
-            Dim mass() As String = Split(Song, " - ")
+            Dim SongParts() As String = Split(Song, " - ")
             mp.URL = p
             mp.Ctlcontrols.play()
             Do
@@ -259,27 +259,27 @@ Partial Public Class Form1
             Chat = Replace(Chat, "{type}", "" + System.IO.Path.GetExtension(p) + "")
             Chat = Replace(Chat, "{path}", "" + p + "")
             Chat = Replace(Chat, "{song}", "" + Song + "")
-            Select Case mass.GetUpperBound(0)
+            Select Case SongParts.GetUpperBound(0)
                 Case 0
-                    Chat = Replace(Chat, "{title}", mass(0))
+                    Chat = Replace(Chat, "{title}", SongParts(0))
                     Chat = Replace(Chat, "{artist}", "N/A")
                     Chat = Replace(Chat, "{album}", "N/A")
                     Chat = Replace(Chat, "{track}", "N/A")
                 Case 1
-                    Chat = Replace(Chat, "{artist}", mass(0))
-                    Chat = Replace(Chat, "{title}", mass(1))
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{title}", SongParts(1))
                     Chat = Replace(Chat, "{album}", "N/A")
                     Chat = Replace(Chat, "{track}", "N/A")
                 Case 2
-                    Chat = Replace(Chat, "{artist}", mass(0))
-                    Chat = Replace(Chat, "{track}", mass(1))
-                    Chat = Replace(Chat, "{title}", mass(2))
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{track}", SongParts(1))
+                    Chat = Replace(Chat, "{title}", SongParts(2))
                     Chat = Replace(Chat, "{album}", "N/A")
                 Case 3
-                    Chat = Replace(Chat, "{artist}", mass(0))
-                    Chat = Replace(Chat, "{album}", mass(1))
-                    Chat = Replace(Chat, "{track}", mass(2))
-                    Chat = Replace(Chat, "{title}", mass(3))
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{album}", SongParts(1))
+                    Chat = Replace(Chat, "{track}", SongParts(2))
+                    Chat = Replace(Chat, "{title}", SongParts(3))
                 Case Else
                     Chat = Replace(Chat, "{artist}", "N/A")
                     Chat = Replace(Chat, "{album}", "N/A")

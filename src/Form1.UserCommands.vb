@@ -518,9 +518,9 @@ Partial Public Class Form1
         If e.what_Said Like "" & trig & "ren *" Then
             e.what_Said = e.what_Said.Substring(Len(trig) + 4)
 
-            Dim currsonger As String = Dirs.Items(PL.SelectedIndex)
-            Song = Path.GetFileNameWithoutExtension(currsonger)
-            Dir = Path.GetDirectoryName(currsonger)
+            Dim CurrentPath As String = Dirs.Items(PL.SelectedIndex)
+            Song = Path.GetFileNameWithoutExtension(CurrentPath)
+            Dir = Path.GetDirectoryName(CurrentPath)
 
             Dim sr() As String = Split(Song, " - ")
             ptimes = PlayTimes.Read("Play Times", Song)
@@ -529,7 +529,7 @@ Partial Public Class Form1
 
             Select Case sr.GetUpperBound(0)
                 Case 0
-                    Song = Path.GetFileNameWithoutExtension(currsonger)
+                    Song = Path.GetFileNameWithoutExtension(CurrentPath)
                 Case 1
                     Artist = sr(0)
                     Title = sr(1)
@@ -547,24 +547,23 @@ Partial Public Class Form1
 
             End Select
 
-            Dim it1 As String = PL.SelectedIndex
+            Dim OldIndex As String = PL.SelectedIndex
             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Renamed:") & " " & BoldIt("" & Song & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
-            Rename(currsonger, "" & Dir & "\" & e.what_Said & IO.Path.GetExtension(currsonger))
+            Rename(CurrentPath, "" & Dir & "\" & e.what_Said & IO.Path.GetExtension(CurrentPath))
             PlayTimes.RemoveKey("Play Times", Song)
-            Dim newly As String = e.what_Said
+            Dim NewName As String = e.what_Said
             PL.Items.Clear()
             Dirs.Items.Clear()
             For Each folder As String In MyDirectorys
                 LoadDirectories(folder)
             Next
             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("To:") & " " & BoldIt("" & e.what_Said & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
-            PL.SelectedIndex = it1
+            PL.SelectedIndex = OldIndex
             clsMemory.Flush()
-            Dim newnew As String = IO.Path.GetFileNameWithoutExtension(currsonger)
             PlayTimes.Save("Play Times", e.what_Said, ptimess)
 
             For i As Integer = 0 To PL.Items.Count - 1
-                If PL.Items(i) = newly Then
+                If PL.Items(i) = NewName Then
                     PL.SelectedIndex = i
                 End If
             Next
@@ -575,13 +574,13 @@ Partial Public Class Form1
 
         ElseIf e.what_Said Like "" & trig & "idle *, *" Then
             e.what_Said = e.what_Said.Substring(Len(trig) + 5)
-            Dim iol() As String = Split(e.what_Said, ", ")
-            rsn = iol(0)
-            int1 = iol(1)
+            Dim IdleParts() As String = Split(e.what_Said, ", ")
+            IdleReason = IdleParts(0)
+            IdleInterval = IdleParts(1)
             mins = 0
             Me.IdleTmr.Enabled = True
             If isend = True Then
-                Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Idler Started:") & " " & BoldIt("" & iol(0) & "") & " " & Color1("Interval:") & " " & BoldIt("" & iol(1) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
+                Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Idler Started:") & " " & BoldIt("" & IdleParts(0) & "") & " " & Color1("Interval:") & " " & BoldIt("" & IdleParts(1) & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             End If
 
 #End Region
@@ -591,15 +590,15 @@ Partial Public Class Form1
         ElseIf e.what_Said Like "" & trig & "count *" Then
             e.what_Said = e.what_Said.Substring(Len(trig) + 6)
 
-            Dim mcar As New ArrayList
+            Dim Matches As New ArrayList
             For Each sr As String In PL.Items
-                If InStr(sr.ToLower, e.what_Said.ToLower) Then mcar.Add(sr)
+                If InStr(sr.ToLower, e.what_Said.ToLower) Then Matches.Add(sr)
             Next
             Dim pct As String
-            pct = GetPercent(mcar.Count, PL.Items.Count, 100)
+            pct = GetPercent(Matches.Count, PL.Items.Count, 100)
 
             Dim CountGotOne As String = Format(PL.Items.Count, "#,###")
-            Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & mcar.Count & "/" & CountGotOne & "") & " " & Color1("Matches Found For") & " " & BoldIt(e.what_Said & " (" & pct & "" & "%)") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & " ")
+            Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & BoldIt("" & Matches.Count & "/" & CountGotOne & "") & " " & Color1("Matches Found For") & " " & BoldIt(e.what_Said & " (" & pct & "" & "%)") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & " ")
 
 #End Region
 
@@ -807,10 +806,10 @@ Partial Public Class Form1
             e.what_Said = e.what_Said.Substring(3)
             If RoomCtl.RoomControl.RoomOwner = True Then
                 Dim opdets() As String = Split(e.what_Said.ToLower, ", ")
-                Dim cars As New ArrayList
-                Dim opz() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
-                For i As Integer = 0 To opz.GetUpperBound(0) - 1
-                    cars.Add(FixScreenName(opz(i)))
+                Dim RoomNames As New ArrayList
+                Dim RoomList() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
+                For i As Integer = 0 To RoomList.GetUpperBound(0) - 1
+                    RoomNames.Add(FixScreenName(RoomList(i)))
                 Next
 
                 For Each op As ListViewItem In ListView1.Items
@@ -820,7 +819,7 @@ Partial Public Class Form1
                     End If
                 Next
 
-                For Each cop As String In cars
+                For Each cop As String In RoomNames
                     If InStr(Replace((cop).ToLower, " ", ""), Replace(opdets(0), " ", "")) Then
                         If Not IsNumeric(opdets(1)) OrElse opdets(1) > 2 Then
                             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Level 1 Or 2 Only") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
@@ -843,10 +842,10 @@ Partial Public Class Form1
             e.what_Said = e.what_Said.Substring(5)
             If RoomCtl.RoomControl.RoomOwner = True Then
                 Dim opdets() As String = Split(e.what_Said.ToLower, ", ")
-                Dim cars As New ArrayList
-                Dim opz() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
-                For i As Integer = 0 To opz.GetUpperBound(0) - 1
-                    cars.Add(opz(i))
+                Dim RoomNames As New ArrayList
+                Dim RoomList() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
+                For i As Integer = 0 To RoomList.GetUpperBound(0) - 1
+                    RoomNames.Add(RoomList(i))
                 Next
 
                 For Each op As ListViewItem In ListView1.Items
@@ -858,7 +857,7 @@ Partial Public Class Form1
                     End If
                 Next
 
-                For Each cop As String In cars
+                For Each cop As String In RoomNames
                     If InStr(Replace((cop).ToLower, " ", ""), Replace(opdets(0), " ", "")) Then
                         Dim lvi As New ListViewItem(cop)
                         Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Operator Doesnt Exist:") & " " & BoldIt("" & lvi.Text & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
@@ -874,10 +873,10 @@ Partial Public Class Form1
         ElseIf e.what_Said Like "imm *" Then
             e.what_Said = e.what_Said.Substring(4)
             If RoomCtl.RoomControl.RoomOwner = True Then
-                Dim cars As New ArrayList
-                Dim opz() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
-                For i As Integer = 0 To opz.GetUpperBound(0) - 1
-                    cars.Add(FixScreenName(opz(i)))
+                Dim RoomNames As New ArrayList
+                Dim RoomList() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
+                For i As Integer = 0 To RoomList.GetUpperBound(0) - 1
+                    RoomNames.Add(FixScreenName(RoomList(i)))
                 Next
 
                 For Each ops As ListViewItem In ListView2.Items
@@ -887,7 +886,7 @@ Partial Public Class Form1
                     End If
                 Next
 
-                For Each cop As String In cars
+                For Each cop As String In RoomNames
                     If InStr(Replace((cop).ToLower, " ", ""), Replace(e.what_Said.ToLower, " ", "")) Then
                         Dim lvi As New ListViewItem(cop)
                         lvi.SubItems.Add("immune")
@@ -904,10 +903,10 @@ Partial Public Class Form1
         ElseIf e.what_Said Like "umm *" Then
             e.what_Said = e.what_Said.Substring(4)
             If RoomCtl.RoomControl.RoomOwner = True Then
-                Dim cars As New ArrayList
-                Dim opz() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
-                For i As Integer = 0 To opz.GetUpperBound(0) - 1
-                    cars.Add(opz(i))
+                Dim RoomNames As New ArrayList
+                Dim RoomList() As String = Split(RoomCtl.RoomControl.AddRoom(False), ",")
+                For i As Integer = 0 To RoomList.GetUpperBound(0) - 1
+                    RoomNames.Add(RoomList(i))
                 Next
 
                 For Each ops As ListViewItem In ListView2.Items

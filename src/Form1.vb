@@ -227,11 +227,11 @@ Partial Public Class Form1
     ''' <summary>
     ''' These shared integers begin at 0 and are shared by every Form1 instance.
     ''' </summary>
-    Public Shared curpos, pmode, int1, int2, mins, int3, int4 As Integer
+    Public Shared curpos, pmode, IdleInterval, int2, mins, int3, int4 As Integer
     ''' <summary>
     ''' The field int likewise hides the Int conversion function inside this class.
     ''' </summary>
-    Dim int, rsn, len1, pos1, time As String
+    Dim int, IdleReason, len1, pos1, time As String
     Dim ptimes As String = PlayTimes.Read("Play Times", "IO.Path.GetFileNameWithoutExtension", "")
     Dim ejects As String = Estats.Read("Ejects", "e.screenname", "")
     Dim kicks As String = Estats.Read("Kicks", "e.screenname", "")
