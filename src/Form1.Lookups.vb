@@ -77,8 +77,8 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
             ' Under disk quotas these differ, so the used and free percentages need not add up to
             ' 100.
             used = CDbl(d.TotalSize) - CDbl(d.FreeSpace)
-            a = Rennelin.GetPercent(CDrive.ConvertFreeBytes2(d.AvailableSpace), CDrive.ConvertFreeBytes2(d.TotalSize), 100)
-            b = Rennelin.GetPercent(CDrive.ConvertFreeBytes2(used), CDrive.ConvertFreeBytes2(d.TotalSize), 100)
+            a = Rennelin.GetPercent(CDrive.ConvertFreeBytesWithoutUnit(d.AvailableSpace), CDrive.ConvertFreeBytesWithoutUnit(d.TotalSize), 100)
+            b = Rennelin.GetPercent(CDrive.ConvertFreeBytesWithoutUnit(used), CDrive.ConvertFreeBytesWithoutUnit(d.TotalSize), 100)
             Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Drive") & " " & Rennelin.BoldIt("" & Drive & ":\") & " " & Rennelin.Color1("Has") & " " & Rennelin.BoldIt("" & CDrive.ConvertFreeBytes(d.AvailableSpace) & "") & " " & Rennelin.Color1("Of") & " " & Rennelin.BoldIt("" & CDrive.ConvertFreeBytes(d.TotalSize) & "") & " " & Rennelin.Color1("Free") & " " & Rennelin.BoldIt("(" & a & "%)") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             Exit Sub
         End If
@@ -98,8 +98,8 @@ err:    Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color
         d = fs.GetDrive(Drive & ":\")
         If d.IsReady Then
             used = CDbl(d.TotalSize) - CDbl(d.FreeSpace)
-            a = Rennelin.GetPercent(CDrive.ConvertFreeBytes2(d.AvailableSpace), CDrive.ConvertFreeBytes2(d.TotalSize), 100)
-            b = Rennelin.GetPercent(CDrive.ConvertFreeBytes2(used), CDrive.ConvertFreeBytes2(d.TotalSize), 100)
+            a = Rennelin.GetPercent(CDrive.ConvertFreeBytesWithoutUnit(d.AvailableSpace), CDrive.ConvertFreeBytesWithoutUnit(d.TotalSize), 100)
+            b = Rennelin.GetPercent(CDrive.ConvertFreeBytesWithoutUnit(used), CDrive.ConvertFreeBytesWithoutUnit(d.TotalSize), 100)
             Rennelin.Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Rennelin.Color1("Capacity:") & " " & Rennelin.BoldIt("" & CDrive.ConvertFreeBytes(d.TotalSize) & "") & " " & Rennelin.Color1("Used:") & " " & Rennelin.BoldIt("" & CDrive.ConvertFreeBytes(used) & " (" & b & "%)") & " <font color=#" & c1 & ">Free: <font color=#" & c2 & "><b>" & CDrive.ConvertFreeBytes(d.AvailableSpace) & " (" & a & "%)</b> <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             Exit Sub
         End If

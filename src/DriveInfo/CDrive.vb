@@ -91,7 +91,6 @@ Public Class CDrive
     ''' <returns>String representation of the Double.</returns> 
     ''' <remarks>Formats to TB, GB, MB, KB or Bytes.</remarks> 
     Public Shared Function ConvertFreeBytes(ByVal Value As Double) As String
-        Dim strReturn As String = ""
 
         ' Units are binary, 1 KB being 1024 bytes, and are tried largest first; 1536 gives 1.5 KB
         ' and 1610612736 gives 1.5 GB. ToString follows the current culture, so the decimal
@@ -125,8 +124,7 @@ Public Class CDrive
     ''' Same scaling as ConvertFreeBytes but without the unit suffix, so the text alone does not say
     ''' whether it is TB, GB, MB, KB or bytes.
     ''' </summary>
-    Public Shared Function ConvertFreeBytes2(ByVal Value As Double) As String
-        Dim strReturn As String = ""
+    Public Shared Function ConvertFreeBytesWithoutUnit(ByVal Value As Double) As String
 
         If Value >= 1099511627776 Then ' First check TeraBytes 
             Value = Value / 1099511627776
@@ -155,8 +153,7 @@ Public Class CDrive
     ''' <summary>
     ''' Always scales to MB whatever the size; 524288 gives 0.5 MB.
     ''' </summary>
-    Public Shared Function ConvertFreeBytes3(ByVal Value As Double) As String
-        Dim strReturn As String = ""
+    Public Shared Function ConvertFreeBytesToMB(ByVal Value As Double) As String
 
         Value = Value / 1048576
         Value = Math.Round(Value, 2)

@@ -50,7 +50,7 @@ Partial Public Module Rennelin
 
     ''' <summary>The file's size in MB.</summary>
     Public Function FileSize1(ByVal FilePath As String) As String
-        Return DriveInfo.CDrive.ConvertFreeBytes3(New FileInfo(FilePath).Length)
+        Return DriveInfo.CDrive.ConvertFreeBytesToMB(New FileInfo(FilePath).Length)
     End Function
 
     ''' <summary>A random whole number from 0 to Max inclusive.</summary>
