@@ -113,9 +113,7 @@ err1:
         TextBox4.Text = sr.ReadToEnd()
         sr.Close()
 
-        Dim TD() As String
         Dim Originz As String
-        Dim Sexz() As String
         Dim OriginzA() As String
         Dim Origin as String
         Dim OriginA() As String
@@ -125,10 +123,7 @@ err1:
         Dim Meaning As String
 
 
-        Dim EG() As String
-
         Dim Genz() As String
-        Dim GenzA() As String
         Dim Only() As String
         Dim MeanA() As String
 

@@ -246,7 +246,6 @@ Partial Public Class Form1
             ElseIf Last.Items.Count < e.what_Said Then
                 Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Error:") & " " & BoldIt("Not Enough Songs Have Been Played") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
             Else
-                Dim pr As String = e.what_Said + 1
                 Last.SelectedIndex = Last.Items.Count - e.what_Said
                 For i As Integer = 0 To PL.Items.Count - 1
                     If PL.Items(i) = Last.Items(Last.SelectedIndex) Then
