@@ -21,17 +21,17 @@ Partial Public Class Form1
                     .SelectedIndex -= 1
                 End If
             End With
-            Dim bname As String = Dirs.Items(PL.SelectedIndex)
-            Song = Path.GetFileNameWithoutExtension(bname)
+            Dim SongPath As String = Dirs.Items(PL.SelectedIndex)
+            Song = Path.GetFileNameWithoutExtension(SongPath)
             ' Last records the name before censoring.
             Last.Items.Add(Song)
-            Dir = Path.GetDirectoryName(bname)
+            Dir = Path.GetDirectoryName(SongPath)
             If censor = True Then
                 Song = Rennelin.Profanity(Song)
             End If
             ' Splits on " - " after censoring, so the chat fields come from the censored name.
-            Dim S() As String = Split(Song, " - ")
-            mp.URL = bname
+            Dim SongParts() As String = Split(Song, " - ")
+            mp.URL = SongPath
             mp.Ctlcontrols.play()
             ' DoEvents keeps the form and player processing messages while waiting for playback to
             ' pass one second, for the player to report an error, or for playback to stop, pause or
@@ -42,7 +42,7 @@ Partial Public Class Form1
             ' On a failed file the play mode picks the next step. Each branch exits so the tag and
             ' count code below doesn't run for the failed file.
             If mp.Error.errorCount <> 0 Then
-                Rennelin.Chatsend(String.Concat("", Rennelin.Color1("Unplayable Media:"), " ", Rennelin.BoldIt(String.Concat("", Song, "")), ""))
+                Rennelin.Chatsend("" & Rennelin.Color1("Unplayable Media:") & " " & Rennelin.BoldIt("" & Song & "") & "")
                 mp.Error.clearErrorQueue()
                 If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
                 If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
@@ -62,7 +62,7 @@ Partial Public Class Form1
             End If
             Unplayables.Clear()
 
-            ID3 = New ID3v11Tag(bname)
+            ID3 = New ID3v11Tag(SongPath)
             Me.id3artist.Text = ID3.Artist
             Me.id3title.Text = ID3.Title
             Me.id3album.Text = ID3.Album
@@ -72,10 +72,10 @@ Partial Public Class Form1
             Me.id3comments.Text = ID3.Comment
             postmr.Enabled = True
             ' Counts are keyed by the censored song name.
-            ptimes = PlayTimes.Read("Play Times", String.Concat("", Song, ""), "")
+            ptimes = PlayTimes.Read("Play Times", "" & Song & "", "")
             ' The stored count is a string; Val reads a missing entry (a first play) as 0.
             ptimes = Val(ptimes) + 1
-            PlayTimes.Save("play times", String.Concat("", Song, ""), ptimes)
+            PlayTimes.Save("play times", "" & Song & "", ptimes)
             TPlayed = Val(Timez.Read("Total", "Total", ""))
             TPlayed = TPlayed + 1
             Timez.Save("Total", "Total", TPlayed)
@@ -88,71 +88,71 @@ Partial Public Class Form1
             len = Rennelin.ConvertTime(CInt(mp.Ctlcontrols.currentItem.duration()))
             Dim fsize As String
             fsize = Rennelin.FileSize1(mp.URL)
-            Dim song1 As String
+            Dim Chat As String
             ' Each token is a literal, case-sensitive match. Tokens left unreplaced reach the chat
             ' as typed.
-            song1 = Replace(txt, "{b}", "<b>")
-            song1 = Replace(song1, "{/b}", "</b>")
-            song1 = Replace(song1, "{u}", "<u>")
-            song1 = Replace(song1, "{/u}", "</u>")
-            song1 = Replace(song1, "{i}", "<i>")
-            song1 = Replace(song1, "{/i}", "</i>")
-            song1 = Replace(song1, "{s}", "<s>")
-            song1 = Replace(song1, "{/s}", "</s>")
-            song1 = Replace(song1, "{num}", String.Concat("", num, ""))
-            song1 = Replace(song1, "{path}", String.Concat("", Dir, ""))
-            song1 = Replace(song1, "{f1}", String.Concat("<font face=" & Chr(34) & f1 & Chr(34) & ">"))
-            song1 = Replace(song1, "{f2}", String.Concat("<font face=" & Chr(34) & f2 & Chr(34) & ">"))
-            song1 = Replace(song1, "{c1}", String.Concat("<font color=#", c1, ">"))
-            song1 = Replace(song1, "{c2}", String.Concat("<font color=#", c2, ">"))
-            song1 = Replace(song1, "{af}", String.Concat("<font face=" & Chr(34) & af & Chr(34) & ">"))
-            song1 = Replace(song1, "{ac}", String.Concat("<font color=#", ac, ">"))
-            song1 = Replace(song1, "{len}", String.Concat("", len, ""))
-            song1 = Replace(song1, "{size}", String.Concat("", fsize, ""))
-            song1 = Replace(song1, "{asc}", String.Concat("", asc, ""))
-            song1 = Replace(song1, "{mode}", String.Concat("Back"))
-            song1 = Replace(song1, "{times}", String.Concat("", ptimes, ""))
-            song1 = Replace(song1, "{brate}", String.Concat("", Format(mp.network.bitRate, "#,###"), "Bps"))
-            song1 = Replace(song1, "{type}", String.Concat("", Path.GetExtension(bname), ""))
-            song1 = Replace(song1, "{path}", String.Concat("", bname, ""))
-            song1 = Replace(song1, "{song}", String.Concat("", Song, ""))
+            Chat = Replace(txt, "{b}", "<b>")
+            Chat = Replace(Chat, "{/b}", "</b>")
+            Chat = Replace(Chat, "{u}", "<u>")
+            Chat = Replace(Chat, "{/u}", "</u>")
+            Chat = Replace(Chat, "{i}", "<i>")
+            Chat = Replace(Chat, "{/i}", "</i>")
+            Chat = Replace(Chat, "{s}", "<s>")
+            Chat = Replace(Chat, "{/s}", "</s>")
+            Chat = Replace(Chat, "{num}", "" & num & "")
+            Chat = Replace(Chat, "{path}", "" & Dir & "")
+            Chat = Replace(Chat, "{f1}", "<font face=" & Chr(34) & f1 & Chr(34) & ">")
+            Chat = Replace(Chat, "{f2}", "<font face=" & Chr(34) & f2 & Chr(34) & ">")
+            Chat = Replace(Chat, "{c1}", "<font color=#" & c1 & ">")
+            Chat = Replace(Chat, "{c2}", "<font color=#" & c2 & ">")
+            Chat = Replace(Chat, "{af}", "<font face=" & Chr(34) & af & Chr(34) & ">")
+            Chat = Replace(Chat, "{ac}", "<font color=#" & ac & ">")
+            Chat = Replace(Chat, "{len}", "" & len & "")
+            Chat = Replace(Chat, "{size}", "" & fsize & "")
+            Chat = Replace(Chat, "{asc}", "" & asc & "")
+            Chat = Replace(Chat, "{mode}", "Back")
+            Chat = Replace(Chat, "{times}", "" & ptimes & "")
+            Chat = Replace(Chat, "{brate}", "" & Format(mp.network.bitRate, "#,###") & "Bps")
+            Chat = Replace(Chat, "{type}", "" & Path.GetExtension(SongPath) & "")
+            Chat = Replace(Chat, "{path}", "" & SongPath & "")
+            Chat = Replace(Chat, "{song}", "" & Song & "")
             ' The field layout follows the number of " - " pieces. For example, "Artist - Title"
             ' gives artist and title, and "Artist - 03 - Title" gives artist, track and title.
             ' Four pieces fill artist, album, track and title in that order. Five or more pieces
             ' leave the fields as N/A and use the whole name as the title.
-            Select Case S.GetUpperBound(0)
+            Select Case SongParts.GetUpperBound(0)
                 Case 0
-                    song1 = Replace(song1, "{title}", S(0))
-                    song1 = Replace(song1, "{artist}", "N/A")
-                    song1 = Replace(song1, "{album}", "N/A")
-                    song1 = Replace(song1, "{track}", "N/A")
+                    Chat = Replace(Chat, "{title}", SongParts(0))
+                    Chat = Replace(Chat, "{artist}", "N/A")
+                    Chat = Replace(Chat, "{album}", "N/A")
+                    Chat = Replace(Chat, "{track}", "N/A")
                 Case 1
-                    song1 = Replace(song1, "{artist}", S(0))
-                    song1 = Replace(song1, "{title}", S(1))
-                    song1 = Replace(song1, "{album}", "N/A")
-                    song1 = Replace(song1, "{track}", "N/A")
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{title}", SongParts(1))
+                    Chat = Replace(Chat, "{album}", "N/A")
+                    Chat = Replace(Chat, "{track}", "N/A")
                 Case 2
-                    song1 = Replace(song1, "{artist}", S(0))
-                    song1 = Replace(song1, "{track}", S(1))
-                    song1 = Replace(song1, "{title}", S(2))
-                    song1 = Replace(song1, "{album}", "N/A")
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{track}", SongParts(1))
+                    Chat = Replace(Chat, "{title}", SongParts(2))
+                    Chat = Replace(Chat, "{album}", "N/A")
                 Case 3
-                    song1 = Replace(song1, "{artist}", S(0))
-                    song1 = Replace(song1, "{album}", S(1))
-                    song1 = Replace(song1, "{track}", S(2))
-                    song1 = Replace(song1, "{title}", S(3))
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{album}", SongParts(1))
+                    Chat = Replace(Chat, "{track}", SongParts(2))
+                    Chat = Replace(Chat, "{title}", SongParts(3))
                 Case Else
-                    song1 = Replace(song1, "{artist}", "N/A")
-                    song1 = Replace(song1, "{album}", "N/A")
-                    song1 = Replace(song1, "{track}", "N/A")
-                    song1 = Replace(song1, "{title}", Song)
+                    Chat = Replace(Chat, "{artist}", "N/A")
+                    Chat = Replace(Chat, "{album}", "N/A")
+                    Chat = Replace(Chat, "{track}", "N/A")
+                    Chat = Replace(Chat, "{title}", Song)
             End Select
             ' Closes any bold, italic, underline or strike tags before the custom line.
-            Rennelin.Chatsend(String.Concat("</b></i></u></s>", song1, ""))
+            Rennelin.Chatsend("</b></i></u></s>" & Chat & "")
             If Balloon = True Then
                 ' The timeout is in milliseconds, and Windows applies its own minimum display
                 ' time.
-                NotifyIcon1.ShowBalloonTip(1, "Previous", String.Concat("", Song, ""), ToolTipIcon.Info)
+                NotifyIcon1.ShowBalloonTip(1, "Previous", "" & Song & "", ToolTipIcon.Info)
             End If
             clsMemory.Flush()
         Catch ex As Exception
@@ -182,14 +182,14 @@ Partial Public Class Form1
                     .SelectedIndex -= 1
                 End If
             End With
-            Dim rname As String = Dirs.Items(PL.SelectedIndex)
-            Song = Path.GetFileNameWithoutExtension(rname)
-            Dir = Path.GetDirectoryName(rname)
+            Dim SongPath As String = Dirs.Items(PL.SelectedIndex)
+            Song = Path.GetFileNameWithoutExtension(SongPath)
+            Dir = Path.GetDirectoryName(SongPath)
             If censor = True Then
                 Song = Rennelin.Profanity(Song)
             End If
-            Dim S() As String = Split(Song, " - ")
-            mp.URL = rname
+            Dim SongParts() As String = Split(Song, " - ")
+            mp.URL = SongPath
             mp.Ctlcontrols.play()
             Do
                 Application.DoEvents()
@@ -197,7 +197,7 @@ Partial Public Class Form1
             ' As in Bck, a failed file hands off by play mode. Mode 3 steps back rather than
             ' retrying the same file.
             If mp.Error.errorCount <> 0 Then
-                Rennelin.Chatsend(String.Concat("", Rennelin.Color1("Unplayable Media:"), " ", Rennelin.BoldIt(String.Concat("", Song, "")), ""))
+                Rennelin.Chatsend("" & Rennelin.Color1("Unplayable Media:") & " " & Rennelin.BoldIt("" & Song & "") & "")
                 mp.Error.clearErrorQueue()
                 If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
                 If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
@@ -217,7 +217,7 @@ Partial Public Class Form1
             End If
             Unplayables.Clear()
 
-            ID3 = New ID3v11Tag(rname)
+            ID3 = New ID3v11Tag(SongPath)
             Me.id3artist.Text = ID3.Artist
             Me.id3title.Text = ID3.Title
             Me.id3album.Text = ID3.Album
@@ -227,9 +227,9 @@ Partial Public Class Form1
             Me.id3comments.Text = ID3.Comment
             postmr.Enabled = True
             ' Repeats share the per-song and total counters with every other play.
-            ptimes = PlayTimes.Read("Play Times", String.Concat("", Song, ""), "")
+            ptimes = PlayTimes.Read("Play Times", "" & Song & "", "")
             ptimes = Val(ptimes) + 1
-            PlayTimes.Save("play times", String.Concat("", Song, ""), ptimes)
+            PlayTimes.Save("play times", "" & Song & "", ptimes)
             TPlayed = Val(Timez.Read("Total", "Total", ""))
             TPlayed = TPlayed + 1
             Timez.Save("Total", "Total", TPlayed)
@@ -241,64 +241,64 @@ Partial Public Class Form1
             len = Rennelin.ConvertTime(CInt(mp.Ctlcontrols.currentItem.duration()))
             Dim fsize As String
             fsize = Rennelin.FileSize1(mp.URL)
-            Dim song1 As String
-            song1 = Replace(txt, "{b}", "<b>")
-            song1 = Replace(song1, "{/b}", "</b>")
-            song1 = Replace(song1, "{u}", "<u>")
-            song1 = Replace(song1, "{/u}", "</u>")
-            song1 = Replace(song1, "{i}", "<i>")
-            song1 = Replace(song1, "{/i}", "</i>")
-            song1 = Replace(song1, "{s}", "<s>")
-            song1 = Replace(song1, "{/s}", "</s>")
-            song1 = Replace(song1, "{num}", String.Concat("", num, ""))
-            song1 = Replace(song1, "{path}", String.Concat("", Dir, ""))
-            song1 = Replace(song1, "{f1}", String.Concat("<font face=" & Chr(34) & f1 & Chr(34) & ">"))
-            song1 = Replace(song1, "{f2}", String.Concat("<font face=" & Chr(34) & f2 & Chr(34) & ">"))
-            song1 = Replace(song1, "{c1}", String.Concat("<font color=#", c1, ">"))
-            song1 = Replace(song1, "{c2}", String.Concat("<font color=#", c2, ">"))
-            song1 = Replace(song1, "{af}", String.Concat("<font face=" & Chr(34) & af & Chr(34) & ">"))
-            song1 = Replace(song1, "{ac}", String.Concat("<font color=#", ac, ">"))
-            song1 = Replace(song1, "{len}", String.Concat("", len, ""))
-            song1 = Replace(song1, "{size}", String.Concat("", fsize, ""))
-            song1 = Replace(song1, "{asc}", String.Concat("", asc, ""))
-            song1 = Replace(song1, "{mode}", String.Concat("Repeat"))
-            song1 = Replace(song1, "{times}", String.Concat("", ptimes, ""))
-            song1 = Replace(song1, "{brate}", String.Concat("", Format(mp.network.bitRate, "#,###"), "Bps"))
-            song1 = Replace(song1, "{type}", String.Concat("", Path.GetExtension(rname), ""))
-            song1 = Replace(song1, "{path}", String.Concat("", rname, ""))
-            song1 = Replace(song1, "{song}", String.Concat("", Song, ""))
-            Select Case S.GetUpperBound(0)
+            Dim Chat As String
+            Chat = Replace(txt, "{b}", "<b>")
+            Chat = Replace(Chat, "{/b}", "</b>")
+            Chat = Replace(Chat, "{u}", "<u>")
+            Chat = Replace(Chat, "{/u}", "</u>")
+            Chat = Replace(Chat, "{i}", "<i>")
+            Chat = Replace(Chat, "{/i}", "</i>")
+            Chat = Replace(Chat, "{s}", "<s>")
+            Chat = Replace(Chat, "{/s}", "</s>")
+            Chat = Replace(Chat, "{num}", "" & num & "")
+            Chat = Replace(Chat, "{path}", "" & Dir & "")
+            Chat = Replace(Chat, "{f1}", "<font face=" & Chr(34) & f1 & Chr(34) & ">")
+            Chat = Replace(Chat, "{f2}", "<font face=" & Chr(34) & f2 & Chr(34) & ">")
+            Chat = Replace(Chat, "{c1}", "<font color=#" & c1 & ">")
+            Chat = Replace(Chat, "{c2}", "<font color=#" & c2 & ">")
+            Chat = Replace(Chat, "{af}", "<font face=" & Chr(34) & af & Chr(34) & ">")
+            Chat = Replace(Chat, "{ac}", "<font color=#" & ac & ">")
+            Chat = Replace(Chat, "{len}", "" & len & "")
+            Chat = Replace(Chat, "{size}", "" & fsize & "")
+            Chat = Replace(Chat, "{asc}", "" & asc & "")
+            Chat = Replace(Chat, "{mode}", "Repeat")
+            Chat = Replace(Chat, "{times}", "" & ptimes & "")
+            Chat = Replace(Chat, "{brate}", "" & Format(mp.network.bitRate, "#,###") & "Bps")
+            Chat = Replace(Chat, "{type}", "" & Path.GetExtension(SongPath) & "")
+            Chat = Replace(Chat, "{path}", "" & SongPath & "")
+            Chat = Replace(Chat, "{song}", "" & Song & "")
+            Select Case SongParts.GetUpperBound(0)
                 Case 0
-                    song1 = Replace(song1, "{title}", S(0))
-                    song1 = Replace(song1, "{artist}", "N/A")
-                    song1 = Replace(song1, "{album}", "N/A")
-                    song1 = Replace(song1, "{track}", "N/A")
+                    Chat = Replace(Chat, "{title}", SongParts(0))
+                    Chat = Replace(Chat, "{artist}", "N/A")
+                    Chat = Replace(Chat, "{album}", "N/A")
+                    Chat = Replace(Chat, "{track}", "N/A")
                 Case 1
-                    song1 = Replace(song1, "{artist}", S(0))
-                    song1 = Replace(song1, "{title}", S(1))
-                    song1 = Replace(song1, "{album}", "N/A")
-                    song1 = Replace(song1, "{track}", "N/A")
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{title}", SongParts(1))
+                    Chat = Replace(Chat, "{album}", "N/A")
+                    Chat = Replace(Chat, "{track}", "N/A")
                 Case 2
-                    song1 = Replace(song1, "{artist}", S(0))
-                    song1 = Replace(song1, "{track}", S(1))
-                    song1 = Replace(song1, "{title}", S(2))
-                    song1 = Replace(song1, "{album}", "N/A")
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{track}", SongParts(1))
+                    Chat = Replace(Chat, "{title}", SongParts(2))
+                    Chat = Replace(Chat, "{album}", "N/A")
                 Case 3
-                    song1 = Replace(song1, "{artist}", S(0))
-                    song1 = Replace(song1, "{album}", S(1))
-                    song1 = Replace(song1, "{track}", S(2))
-                    song1 = Replace(song1, "{title}", S(3))
+                    Chat = Replace(Chat, "{artist}", SongParts(0))
+                    Chat = Replace(Chat, "{album}", SongParts(1))
+                    Chat = Replace(Chat, "{track}", SongParts(2))
+                    Chat = Replace(Chat, "{title}", SongParts(3))
                 Case Else
-                    song1 = Replace(song1, "{artist}", "N/A")
-                    song1 = Replace(song1, "{album}", "N/A")
-                    song1 = Replace(song1, "{track}", "N/A")
-                    song1 = Replace(song1, "{title}", Song)
+                    Chat = Replace(Chat, "{artist}", "N/A")
+                    Chat = Replace(Chat, "{album}", "N/A")
+                    Chat = Replace(Chat, "{track}", "N/A")
+                    Chat = Replace(Chat, "{title}", Song)
             End Select
             ' Closes open formatting tags before the custom line.
-            Rennelin.Chatsend(String.Concat("</b></i></u></s>", song1, ""))
+            Rennelin.Chatsend("</b></i></u></s>" & Chat & "")
 
             If Balloon = True Then
-                NotifyIcon1.ShowBalloonTip(1, "Repeat", String.Concat("", Song, ""), ToolTipIcon.Info)
+                NotifyIcon1.ShowBalloonTip(1, "Repeat", "" & Song & "", ToolTipIcon.Info)
             End If
             clsMemory.Flush()
         Catch ex As Exception

@@ -6,16 +6,16 @@ Partial Public Class Form1
 
     Private Sub info()
         Try
-            Dim fpath As String, template As String, time As String, num As String, bytes As String
-            Dim parsed As String, sn As String()
+            Dim SongPath As String, template As String, time As String, num As String, bytes As String
+            Dim parsed As String, SongParts As String()
 
             ' Dirs holds the full paths in the same order as PL, so the two indexes must stay
             ' aligned. With nothing selected the index is -1, this line throws, and the Catch
             ' reports it.
-            fpath = Dirs.Items(PL.SelectedIndex)
+            SongPath = Dirs.Items(PL.SelectedIndex)
 
-            Song = Path.GetFileNameWithoutExtension(fpath)
-            Dir = Path.GetDirectoryName(fpath)
+            Song = Path.GetFileNameWithoutExtension(SongPath)
+            Dir = Path.GetDirectoryName(SongPath)
 
 
             ' Censoring happens before the split and before the play count is keyed, so both use
@@ -27,11 +27,11 @@ Partial Public Class Form1
 
             ' The number of parts decides how they map to fields below. For example, "Artist -
             ' Title" gives two parts, so the upper bound is 1.
-            sn = Split(Song, " - ")
+            SongParts = Split(Song, " - ")
 
 
             'id3 information
-            ID3 = New ID3v11Tag(fpath)
+            ID3 = New ID3v11Tag(SongPath)
 
             id3artist.Text = ID3.Artist
             id3title.Text = ID3.Title
@@ -98,32 +98,32 @@ Partial Public Class Form1
             parsed = Replace(parsed, "{times}", "" & ptimes & "")
 
             parsed = Replace(parsed, "{brate}", "" & Format(mp.network.bitRate, "#,###") & "Bps")
-            parsed = Replace(parsed, "{type}", "" & Path.GetExtension(fpath) & "")
-            parsed = Replace(parsed, "{path}", "" & fpath & "")
+            parsed = Replace(parsed, "{type}", "" & Path.GetExtension(SongPath) & "")
+            parsed = Replace(parsed, "{path}", "" & SongPath & "")
 
             ' The upper bound is the part count minus one. With five or more parts, the whole song
             ' name becomes the title.
-            Select Case sn.GetUpperBound(0)
+            Select Case SongParts.GetUpperBound(0)
                 Case 0
-                    parsed = Replace(parsed, "{title}", sn(0))
+                    parsed = Replace(parsed, "{title}", SongParts(0))
                     parsed = Replace(parsed, "{artist}", "N/A")
                     parsed = Replace(parsed, "{album}", "N/A")
                     parsed = Replace(parsed, "{track}", "N/A")
                 Case 1
-                    parsed = Replace(parsed, "{artist}", sn(0))
-                    parsed = Replace(parsed, "{title}", sn(1))
+                    parsed = Replace(parsed, "{artist}", SongParts(0))
+                    parsed = Replace(parsed, "{title}", SongParts(1))
                     parsed = Replace(parsed, "{album}", "N/A")
                     parsed = Replace(parsed, "{track}", "N/A")
                 Case 2
-                    parsed = Replace(parsed, "{artist}", sn(0))
-                    parsed = Replace(parsed, "{track}", sn(1))
-                    parsed = Replace(parsed, "{title}", sn(2))
+                    parsed = Replace(parsed, "{artist}", SongParts(0))
+                    parsed = Replace(parsed, "{track}", SongParts(1))
+                    parsed = Replace(parsed, "{title}", SongParts(2))
                     parsed = Replace(parsed, "{album}", "N/A")
                 Case 3
-                    parsed = Replace(parsed, "{artist}", sn(0))
-                    parsed = Replace(parsed, "{album}", sn(1))
-                    parsed = Replace(parsed, "{track}", sn(2))
-                    parsed = Replace(parsed, "{title}", sn(3))
+                    parsed = Replace(parsed, "{artist}", SongParts(0))
+                    parsed = Replace(parsed, "{album}", SongParts(1))
+                    parsed = Replace(parsed, "{track}", SongParts(2))
+                    parsed = Replace(parsed, "{title}", SongParts(3))
                 Case Else
                     parsed = Replace(parsed, "{artist}", "N/A")
                     parsed = Replace(parsed, "{album}", "N/A")
@@ -149,12 +149,12 @@ Partial Public Class Form1
         End If
 
         ' This is the track selected before the random pick, so Last records the previous track.
-        Dim selfav As String = Dirs.Items(PL.SelectedIndex)
+        Dim SongPath As String = Dirs.Items(PL.SelectedIndex)
 
-        Song = Path.GetFileNameWithoutExtension(selfav)
+        Song = Path.GetFileNameWithoutExtension(SongPath)
         Last.Items.Add(Song)
 
-        Dir = Path.GetDirectoryName(selfav)
+        Dir = Path.GetDirectoryName(SongPath)
         LstFav.SelectedIndex = Rennelin.RandomNumber(LstFav.Items.Count - 1, True)
 
         ' Matches by display text, and the first match wins. If no playlist item matches, nothing

@@ -161,16 +161,12 @@ Partial Public Class Form1
         Next
         CS1.ScanON() : CS2.ScanON() : CS3.ScanON() : CS5.ScanON() : CS6.ScanON()
         '-------------LOADING CHECKBOXES-------------
-        Dim TPcase1 As String = Csends.Read("Settings", "Lower Case", "")
-        lcase1 = CBool(TPcase1)
-        Dim Tpcase2 As String = Csends.Read("Settings", "Proper Case", "")
-        pcase1 = CBool(Tpcase2)
-        Dim TEcase As String = Csends.Read("Settings", "Elite", "")
-        elite = CBool(TEcase)
+        lcase1 = CBool(Csends.Read("Settings", "Lower Case", ""))
+        pcase1 = CBool(Csends.Read("Settings", "Proper Case", ""))
+        elite = CBool(Csends.Read("Settings", "Elite", ""))
         CheckBT = Config.Read("Settings", "Balloon Tip", "")
         Balloon = CBool(CheckBT)
-        Dim tcen As String = Config.Read("Settings", "Censor", "")
-        censor = CBool(tcen)
+        censor = CBool(Config.Read("Settings", "Censor", ""))
         '-------------LOADING LISTS-------------
         LoadLvw(ListView1, Application.StartupPath & "\Ops.lst", "@")
         Dim note1 As New Notes
@@ -239,8 +235,7 @@ Partial Public Class Form1
         ' With "#,###", 1234 becomes "1,234" and 0 becomes an empty string.
         Dim Medialibrary As String = Format((PL.Items.Count), "#,###")
         vc = GetVideoCard()
-        Dim chkload As String = Config.Read("Settings", "Check Update", "")
-        CheckForLoadUpdate = CBool(chkload)
+        CheckForLoadUpdate = CBool(Config.Read("Settings", "Check Update", ""))
         If CheckForLoadUpdate = True Then
             checkloadupdate()
         End If
@@ -302,9 +297,9 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub PlaySelected()
         Try
-            Dim sng1 As String = Dirs.Items.Item(PL.SelectedIndex)
-            Song = Path.GetFileNameWithoutExtension(sng1)
-            Dir = Path.GetDirectoryName(sng1)
+            Dim SongPath As String = Dirs.Items.Item(PL.SelectedIndex)
+            Song = Path.GetFileNameWithoutExtension(SongPath)
+            Dir = Path.GetDirectoryName(SongPath)
             ' The history list gets the name before censoring.
             Last.Items.Add(Song)
             ' From here on Song may be the filtered name. Chat text, the balloon and the
@@ -312,8 +307,8 @@ Partial Public Class Form1
             If censor = True Then Song = Profanity(Song)
             ' "Artist - Album - 03 - Title" splits into 4 parts, giving an upper bound of 3 in the
             ' Select below.
-            Dim SongType() As String = Split(Song, " - ")
-            mp.URL = sng1
+            Dim SongParts() As String = Split(Song, " - ")
+            mp.URL = SongPath
             mp.Ctlcontrols.play()
             ' DoEvents keeps the window responsive while waiting. The loop waits until playback
             ' passes one second, the player reports an error, or playback stops, pauses or ends
@@ -343,8 +338,7 @@ Partial Public Class Form1
                 End If
             End If
             Unplayables.Clear()
-            Dim a As String = sng1
-            ID3 = New ID3v11Tag(a)
+            ID3 = New ID3v11Tag(SongPath)
             id3artist.Text = ID3.Artist
             id3title.Text = ID3.Title
             id3album.Text = ID3.Album
@@ -387,33 +381,33 @@ Partial Public Class Form1
             sends = Replace(sends, "{times}", "" & ptimes & "")
             ' A bit rate of 0 formats as empty, leaving just "Bps".
             sends = Replace(sends, "{brate}", "" & Format((mp.network.bitRate), "#,###") & "Bps")
-            sends = Replace(sends, "{type}", "" & Path.GetExtension(sng1) & "")
-            sends = Replace(sends, "{path}", "" & sng1 & "")
+            sends = Replace(sends, "{type}", "" & Path.GetExtension(SongPath) & "")
+            sends = Replace(sends, "{path}", "" & SongPath & "")
             sends = Replace(sends, "{song}", "" & Song & "")
             ' Parts map by count. 1 part is the title. 2 are artist and title. 3 are artist, track
             ' and title. 4 are artist, album, track and title. With 5 or more, the whole name
             ' becomes the title.
-            Select Case SongType.GetUpperBound(0)
+            Select Case SongParts.GetUpperBound(0)
                 Case 0
-                    sends = Replace(sends, "{title}", SongType(0))
+                    sends = Replace(sends, "{title}", SongParts(0))
                     sends = Replace(sends, "{artist}", "N/A")
                     sends = Replace(sends, "{album}", "N/A")
                     sends = Replace(sends, "{track}", "N/A")
                 Case 1
-                    sends = Replace(sends, "{artist}", SongType(0))
-                    sends = Replace(sends, "{title}", SongType(1))
+                    sends = Replace(sends, "{artist}", SongParts(0))
+                    sends = Replace(sends, "{title}", SongParts(1))
                     sends = Replace(sends, "{album}", "N/A")
                     sends = Replace(sends, "{track}", "N/A")
                 Case 2
-                    sends = Replace(sends, "{artist}", SongType(0))
-                    sends = Replace(sends, "{track}", SongType(1))
-                    sends = Replace(sends, "{title}", SongType(2))
+                    sends = Replace(sends, "{artist}", SongParts(0))
+                    sends = Replace(sends, "{track}", SongParts(1))
+                    sends = Replace(sends, "{title}", SongParts(2))
                     sends = Replace(sends, "{album}", "N/A")
                 Case 3
-                    sends = Replace(sends, "{artist}", SongType(0))
-                    sends = Replace(sends, "{album}", SongType(1))
-                    sends = Replace(sends, "{track}", SongType(2))
-                    sends = Replace(sends, "{title}", SongType(3))
+                    sends = Replace(sends, "{artist}", SongParts(0))
+                    sends = Replace(sends, "{album}", SongParts(1))
+                    sends = Replace(sends, "{track}", SongParts(2))
+                    sends = Replace(sends, "{title}", SongParts(3))
                 Case Else
                     sends = Replace(sends, "{artist}", "N/A")
                     sends = Replace(sends, "{album}", "N/A")

@@ -3,9 +3,6 @@ Imports AxWMPLib
 Imports Audio_Blast_2.Rennelin
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
-#Region "Variables"
-#End Region
-
 #Region "Random"
     ''' <summary>
     ''' Plays a random PL entry, shows its tags, updates the per-track and total play counts, and
@@ -18,12 +15,12 @@ Partial Public Class Form1
             PL.SelectedIndex = RandomNumber(PL.Items.Count - 1, True)
             ' Dirs holds the full path at the same index as the PL entry, so both lists must stay
             ' the same length and in the same order.
-            Dim p As String = Dirs.Items(PL.SelectedIndex)
-            Song = Path.GetFileNameWithoutExtension(p)
+            Dim SongPath As String = Dirs.Items(PL.SelectedIndex)
+            Song = Path.GetFileNameWithoutExtension(SongPath)
             ' The history list gets the name before censoring, but the chat messages and split
             ' parts below use the censored name.
             Last.Items.Add(Song)
-            Dir = Path.GetDirectoryName(p)
+            Dir = Path.GetDirectoryName(SongPath)
 
             If censor = True Then Song = Profanity(Song)
 
@@ -31,7 +28,7 @@ Partial Public Class Form1
             ' upper bound 2, so artist is A, track is B and title is C. With five or more parts,
             ' the whole name becomes the title.
             Dim SongParts() As String = Split(Song, " - ")
-            mp.URL = p
+            mp.URL = SongPath
             mp.Ctlcontrols.play()
             ' Waits until playback is past one second, the player has queued an error, or playback
             ' has stopped, paused or ended first. DoEvents keeps the form pumping messages
@@ -63,7 +60,7 @@ Partial Public Class Form1
             End If
             Unplayables.Clear()
             'display ID3 tags
-            ID3 = New ID3v11Tag(p)
+            ID3 = New ID3v11Tag(SongPath)
             id3artist.Text = ID3.Artist
             id3title.Text = ID3.Title
             id3album.Text = ID3.Album
@@ -117,8 +114,8 @@ Partial Public Class Form1
             ' A bit rate of 128000 gives "128,000Bps". Because of the "#,###" format, a rate of 0
             ' gives just "Bps".
             Chat = Replace(Chat, "{brate}", "" + Format(mp.network.bitRate, "#,###") + "Bps")
-            Chat = Replace(Chat, "{type}", "" + System.IO.Path.GetExtension(p) + "")
-            Chat = Replace(Chat, "{path}", "" + p + "")
+            Chat = Replace(Chat, "{type}", "" + System.IO.Path.GetExtension(SongPath) + "")
+            Chat = Replace(Chat, "{path}", "" + SongPath + "")
             Chat = Replace(Chat, "{song}", "" + Song + "")
             Select Case SongParts.GetUpperBound(0)
                 Case 0
@@ -177,15 +174,15 @@ Partial Public Class Form1
                     .SelectedIndex += 1
                 End If
             End With
-            Dim p As String = Dirs.Items(PL.SelectedIndex)
-            Song = Path.GetFileNameWithoutExtension(p)
+            Dim SongPath As String = Dirs.Items(PL.SelectedIndex)
+            Song = Path.GetFileNameWithoutExtension(SongPath)
             Last.Items.Add(Song)
-            Dir = Path.GetDirectoryName(p)
+            Dir = Path.GetDirectoryName(SongPath)
 
             If censor = True Then Song = Profanity(Song)
 
             Dim SongParts() As String = Split(Song, " - ")
-            mp.URL = p
+            mp.URL = SongPath
             mp.Ctlcontrols.play()
             Do
                 Application.DoEvents()
@@ -211,7 +208,7 @@ Partial Public Class Form1
             End If
             Unplayables.Clear()
             'display ID3 tags
-            ID3 = New ID3v11Tag(p)
+            ID3 = New ID3v11Tag(SongPath)
             id3artist.Text = ID3.Artist
             id3title.Text = ID3.Title
             id3album.Text = ID3.Album
@@ -256,8 +253,8 @@ Partial Public Class Form1
             Chat = Replace(Chat, "{mode}", "Next")
             Chat = Replace(Chat, "{times}", "" + ptimes + "")
             Chat = Replace(Chat, "{brate}", "" + Format(mp.network.bitRate, "#,###") + "Bps")
-            Chat = Replace(Chat, "{type}", "" + System.IO.Path.GetExtension(p) + "")
-            Chat = Replace(Chat, "{path}", "" + p + "")
+            Chat = Replace(Chat, "{type}", "" + System.IO.Path.GetExtension(SongPath) + "")
+            Chat = Replace(Chat, "{path}", "" + SongPath + "")
             Chat = Replace(Chat, "{song}", "" + Song + "")
             Select Case SongParts.GetUpperBound(0)
                 Case 0

@@ -517,38 +517,38 @@ Partial Public Class Form1
         If e.what_Said Like "" & trig & "ren *" Then
             e.what_Said = e.what_Said.Substring(Len(trig) + 4)
 
-            Dim CurrentPath As String = Dirs.Items(PL.SelectedIndex)
-            Song = Path.GetFileNameWithoutExtension(CurrentPath)
-            Dir = Path.GetDirectoryName(CurrentPath)
+            Dim SongPath As String = Dirs.Items(PL.SelectedIndex)
+            Song = Path.GetFileNameWithoutExtension(SongPath)
+            Dir = Path.GetDirectoryName(SongPath)
 
-            Dim sr() As String = Split(Song, " - ")
+            Dim SongParts() As String = Split(Song, " - ")
             ptimes = PlayTimes.Read("Play Times", Song)
             Dim ptimess As String
             ptimess = ptimes
 
-            Select Case sr.GetUpperBound(0)
+            Select Case SongParts.GetUpperBound(0)
                 Case 0
-                    Song = Path.GetFileNameWithoutExtension(CurrentPath)
+                    Song = Path.GetFileNameWithoutExtension(SongPath)
                 Case 1
-                    Artist = sr(0)
-                    Title = sr(1)
+                    Artist = SongParts(0)
+                    Title = SongParts(1)
 
                 Case 2
-                    Artist = sr(0)
-                    Album = sr(1)
-                    Title = sr(2)
+                    Artist = SongParts(0)
+                    Album = SongParts(1)
+                    Title = SongParts(2)
 
                 Case 3
-                    Artist = sr(0)
-                    Track = sr(1)
-                    Album = sr(2)
-                    Title = sr(3)
+                    Artist = SongParts(0)
+                    Track = SongParts(1)
+                    Album = SongParts(2)
+                    Title = SongParts(3)
 
             End Select
 
             Dim OldIndex As String = PL.SelectedIndex
             Chatsend("</u></b></i></s><font face=""" & af & """><font color=#" & ac & ">" & asc & " " & Color1("Renamed:") & " " & BoldIt("" & Song & "") & " <font face=""" & ef & """><font color=#" & ec & ">" & eac & "")
-            Rename(CurrentPath, "" & Dir & "\" & e.what_Said & IO.Path.GetExtension(CurrentPath))
+            Rename(SongPath, "" & Dir & "\" & e.what_Said & IO.Path.GetExtension(SongPath))
             PlayTimes.RemoveKey("Play Times", Song)
             Dim NewName As String = e.what_Said
             PL.Items.Clear()
