@@ -6,9 +6,6 @@ Imports System.Management
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "idk what this is"
-#End Region
-
 #Region "Chatsend"
 #Region "Definitioncode"
     Private Shared Function AsChatText(ByVal value As String) As String
