@@ -38,14 +38,13 @@ Partial Public Class Form1
             ' end first.
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
+            Loop Until PlaybackWaitOver()
             ' On a failed file the play mode picks the next step. Each branch exits so the tag and
             ' count code below doesn't run for the failed file.
             If mp.Error.errorCount <> 0 Then
                 Rennelin.Chatsend("" & Rennelin.Color1("Unplayable Media:") & " " & Rennelin.BoldIt("" & Song & "") & "")
                 mp.Error.clearErrorQueue()
-                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
-                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
+                If EveryEntryUnplayable() Then Exit Sub
                 If pmode = 0 Or pmode = 2 Or pmode = 4 Then
                     random()
                     Exit Sub
@@ -193,14 +192,13 @@ Partial Public Class Form1
             mp.Ctlcontrols.play()
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
+            Loop Until PlaybackWaitOver()
             ' As in Bck, a failed file hands off by play mode. Mode 3 steps back rather than
             ' retrying the same file.
             If mp.Error.errorCount <> 0 Then
                 Rennelin.Chatsend("" & Rennelin.Color1("Unplayable Media:") & " " & Rennelin.BoldIt("" & Song & "") & "")
                 mp.Error.clearErrorQueue()
-                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
-                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
+                If EveryEntryUnplayable() Then Exit Sub
                 If pmode = 0 Or pmode = 2 Or pmode = 4 Then
                     random()
                     Exit Sub

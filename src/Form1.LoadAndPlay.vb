@@ -292,6 +292,23 @@ Partial Public Class Form1
         mp.Ctlcontrols.stop()
     End Sub
     ''' <summary>
+    ''' True once the wait after play is over: playback has passed one second, the player has
+    ''' queued an error, or playback stopped, paused or ended first.
+    ''' </summary>
+    Private Function PlaybackWaitOver() As Boolean
+        Return mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
+    End Function
+    ''' <summary>
+    ''' Notes the selected entry as unplayable. True, with the list emptied, once every entry
+    ''' (every favourite in mode 5) has failed, so the retries stop.
+    ''' </summary>
+    Private Function EveryEntryUnplayable() As Boolean
+        If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
+        If Unplayables.Count < If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Return False
+        Unplayables.Clear()
+        Return True
+    End Function
+    ''' <summary>
     ''' Uses PL.SelectedIndex to index Dirs, relying on the pairing built in MediaSearch. With no
     ''' selection the index is -1, and the exception is shown as a message.
     ''' </summary>
@@ -315,12 +332,11 @@ Partial Public Class Form1
             ' first, so other UI events can run during the wait.
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
+            Loop Until PlaybackWaitOver()
             If mp.Error.errorCount <> 0 Then
                 Chatsend("" & Color1("Unplayable Media:") & " " & BoldIt("" & Song & "") & "")
                 mp.Error.clearErrorQueue()
-                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
-                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
+                If EveryEntryUnplayable() Then Exit Sub
                 ' Modes 0, 2 and 4 go to random, 1 to Nxt, 5 to rndfav and 3 to Bck. Any other
                 ' mode falls through and continues with the failed track.
                 If pmode = 0 Or pmode = 2 Or pmode = 4 Then

@@ -35,12 +35,11 @@ Partial Public Class Form1
             ' meanwhile, so timers and clicks still run during the wait.
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
+            Loop Until PlaybackWaitOver()
             If mp.Error.errorCount <> 0 Then
                 Chatsend("" + Color1("Unplayable Media:") + " " + BoldIt("" + Song + "") + "")
                 mp.Error.clearErrorQueue()
-                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
-                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
+                If EveryEntryUnplayable() Then Exit Sub
                 ' Each pmode starts its own retry. 0, 2 and 4 pick at random, 1 takes the next
                 ' track, 5 calls rndfav and 3 calls Bck. Any other pmode value falls through and
                 ' goes on to show tags and post the chat message for the failed track.
@@ -186,12 +185,11 @@ Partial Public Class Form1
             mp.Ctlcontrols.play()
             Do
                 Application.DoEvents()
-            Loop Until mp.Ctlcontrols.currentPosition > 1 Or mp.Error.errorCount <> 0 Or mp.playState = WMPLib.WMPPlayState.wmppsStopped Or mp.playState = WMPLib.WMPPlayState.wmppsPaused Or mp.playState = WMPLib.WMPPlayState.wmppsMediaEnded
+            Loop Until PlaybackWaitOver()
             If mp.Error.errorCount <> 0 Then
                 Chatsend("" + Color1("Unplayable Media:") + " " + BoldIt("" + Song + "") + "")
                 mp.Error.clearErrorQueue()
-                If Not Unplayables.Contains(PL.SelectedIndex) Then Unplayables.Add(PL.SelectedIndex)
-                If Unplayables.Count >= If(pmode = 5, LstFav.Items.Count, PL.Items.Count) Then Unplayables.Clear() : Exit Sub
+                If EveryEntryUnplayable() Then Exit Sub
                 If pmode = 0 Or pmode = 2 Or pmode = 4 Then
                     random()
                     Exit Sub
