@@ -98,10 +98,12 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' When a track reaches its end (not a stop by the user), goes on by the play mode: 1
-    ''' continuous, 2 shuffle, 3 reverse, 4 repeat, 5 favourites shuffle, 0 none.
+    ''' continuous, 2 shuffle, 3 reverse, 4 repeat, 5 favourites shuffle, 0 none. It stops
+    ''' the player first, as the player does itself after the end, so each end is acted on once.
     ''' </summary>
     Private Sub PmdTmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PmdTmr.Tick
         If mp.playState <> WMPLib.WMPPlayState.wmppsMediaEnded Then Exit Sub
+        mp.Ctlcontrols.stop()
         Select Case pmode
             Case 1 : Nxt()
             Case 2 : random()

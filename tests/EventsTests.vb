@@ -128,6 +128,12 @@ Public Class EventsTests
             F.PL.SelectedIndex = F.PL.Items.Count - 1
             Click(F.btnPlay)
             Assert.Contains("<b>" & F.PL.SelectedItem & "</b>", Chat.WaitFor("Repeat: ", 6))
+            ' Shuffle Favorites with no favourites says so once for a track that ends.
+            Chat.Ask("shuffav", "Play Mode:")
+            Click(F.btnPlay)
+            Chat.WaitFor("Favorites Found", 6)
+            Chat.Pump(1)
+            Assert.Single(Chat.Answers().FindAll(Function(s) s.Contains("Favorites Found")))
         Finally
             F.NoneToolStripMenuItem.PerformClick()
             F.Stp()
